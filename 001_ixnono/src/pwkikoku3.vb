@@ -219,7 +219,7 @@ Public Class pwkikoku3
 			'暗号化のON/OFFがない、出ないなら実行中止
 			If Not (EncChange Or m_Enc) Then Return False
 
-			Dim subkey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\" & comp & "\" & sname & "\" & subkeyname & "\set")
+			Dim subkey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\" & Me.comp & "\" & Me.sname & "\" & subkeyname & "\set")
 			Dim r As New Random
 			subkey.SetValue("mpass", enc.EncryptString(r.Next(99999).ToString("D5") & enc.GetSHA1Hash(pw), pw, True))
 			subkey.SetValue("AESOK", True)
