@@ -435,18 +435,18 @@ Partial Public Class LicSys
                 id = id + 1
             End While
         Catch exx As FormatException
+            BFileNotF = True
             If NoReload = False Then
                 ReLoadData()
             End If
-            BFileNotF = True
             Exit Sub
         Finally
             srbf.Close()
         End Try
+        BFileNotF = False
         If NoReload = False Then
             ReLoadData()
         End If
-        BFileNotF = False
     End Sub
 
     Public Function Genlc(ByVal id As String) As Integer

@@ -5,7 +5,7 @@ Imports System.Management
 
 Public NotInheritable Class util
     Public Shared Function TrustedTime_WIM() As DateTime
-        If (System.Environment.OSVersion.Version.Major < 6) Or (System.Environment.OSVersion.Version.Major = 6 And System.Environment.OSVersion.Version.Minor < 1) Then  'winXP以前の対応
+        If (System.Environment.OSVersion.Platform <> PlatformID.Win32NT) Or (System.Environment.OSVersion.Version.Major < 6) Or (System.Environment.OSVersion.Version.Major = 6 And System.Environment.OSVersion.Version.Minor < 1) Then  'winXP以前とWindows以外の対応
             Return TrustedTime_tmpFile
         End If
 
@@ -66,7 +66,7 @@ Public Class TrustedTime
         Dim timese As DateTime = DateTime.Now
 
 
-        If (UseAnotherclass) And Not ((System.Environment.OSVersion.Version.Major < 6) Or (System.Environment.OSVersion.Version.Major = 6 And System.Environment.OSVersion.Version.Minor < 1)) Then  'winXP以前の対応
+        If (UseAnotherclass) And (System.Environment.OSVersion.Platform = PlatformID.Win32NT) And Not ((System.Environment.OSVersion.Version.Major < 6) Or (System.Environment.OSVersion.Version.Major = 6 And System.Environment.OSVersion.Version.Minor < 1)) Then  'winXP以前とWindows以外の対応
 
             Try
                 timeWIM = util.TrustedTime_WIM()
