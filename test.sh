@@ -3,7 +3,9 @@
 # in Xvfb with a window manager, on a fresh registry.
 set -euo pipefail
 cd "$(dirname "$0")"
-dotnet build ixnono.slnx
+target="${1:-ixnono.slnx}"
+[ $# -gt 0 ] && shift
+dotnet build "$target"
 tmp=$(mktemp -d)
 mkdir -p "$tmp/home" "$tmp/machine"
 Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$tmp/display" 2>/dev/null &
@@ -14,4 +16,4 @@ matchbox-window-manager -use_titlebar no 2>/dev/null &
 wm=$!
 trap 'kill $wm $xvfb 2>/dev/null; rm -rf "$tmp"' EXIT
 export MONO_IOMAP=all MONO_REGISTRY_PATH="$tmp/machine"
-HOME="$tmp/home" DOTNET_CLI_HOME="$tmp/home" dotnet test ixnono.slnx --no-build "$@"
+HOME="$tmp/home" DOTNET_CLI_HOME="$tmp/home" dotnet test "$target" --no-build "$@"
