@@ -214,6 +214,7 @@ Public Class wtool
 		regkey1 = My.Computer.Registry.CurrentUser.CreateSubKey( _
 			"Software\" & comp & "\" & sname)
 		regkey1.SetValue("Th", no)
+		regkey1.Close()
 	End Sub
 
 	Public Shared Sub settheme(ByVal no As Integer)
