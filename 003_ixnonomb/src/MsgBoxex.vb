@@ -182,9 +182,9 @@ Public Class MsgBoxex
             If Buttonssetonlyleftacc Then
                 Select Case m_buttons
                     Case System.Windows.Forms.MessageBoxButtons.AbortRetryIgnore
-                        Me.Btn2d = DialogResult.Abort
-                        Me.Btn1d = DialogResult.Retry
-                        Me.Btn3d = DialogResult.Ignore
+                        Me.Btn3d = DialogResult.Abort
+                        Me.Btn2d = DialogResult.Retry
+                        Me.Btn1d = DialogResult.Ignore
                     Case System.Windows.Forms.MessageBoxButtons.OK
                         Me.Btn1d = DialogResult.OK
                         Me.Btn2d = DialogResult.None

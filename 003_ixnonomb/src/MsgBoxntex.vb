@@ -67,7 +67,7 @@ Partial Public Class MsgBoxntex
 
     Dim m_icons As MessageBoxIcon
     Dim iconx As Image
-    Const BCM_SETSHIELD As Integer = &H1604
+    Const BCM_SETSHIELD As Integer = &H160C
     ''' <summary>
     ''' Starts True, so the picture is hidden unless Icons is set.
     ''' </summary>
@@ -150,9 +150,9 @@ Partial Public Class MsgBoxntex
             If m_buttonssetonlyleftacc Then
                 Select Case m_buttons
                     Case MessageBoxButtons.AbortRetryIgnore
-                        Btn2d = DialogResult.Abort
-                        Btn1d = DialogResult.Retry
-                        Btn3d = DialogResult.Ignore
+                        Btn3d = DialogResult.Abort
+                        Btn2d = DialogResult.Retry
+                        Btn1d = DialogResult.Ignore
                     Case MessageBoxButtons.OK
                         Btn1d = DialogResult.OK
                         Btn2d = DialogResult.None

@@ -201,6 +201,18 @@ Public Class ProgressDialog
     End Sub
 
     ''' <summary>
+    ''' ダイアログを閉じます。Closing はこの後 True を返します。
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub Close()
+        ' 表示していないダイアログや、閉じた後のダイアログでは何もしません。
+        If form Is Nothing OrElse m_closing Then Exit Sub
+        m_closing = True
+        ' form_Closing は m_closing が True なので閉じるのを止めません。
+        If Not form.IsDisposed Then form.Invoke(New MethodInvoker(AddressOf form.Close))
+    End Sub
+
+    ''' <summary>
     ''' 終了
     ''' </summary>
     ''' <remarks></remarks>

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 
 ''' <summary>
 ''' Shows a native command-link button on Windows version 6 and later, and a plain button with a
-''' label on older versions. Both inner buttons feed the same Click event.
+''' label on older versions and on other platforms. Both inner buttons feed the same Click event.
 ''' </summary>
 <DefaultEvent("Click")> _
 Public Class ButtonwithNote
@@ -17,7 +17,7 @@ Public Class ButtonwithNote
 
         ' Panel1 holds the command-link button, and Panel3 holds the fallback button and label.
         ' Exactly one of them is visible.
-        If Environment.OSVersion.Version.Major >= 6 Then
+        If Environment.OSVersion.Version.Major >= 6 And Environment.OSVersion.Platform = PlatformID.Win32NT Then
             Panel3.Visible = False
             Panel1.Visible = True
         Else
@@ -99,7 +99,7 @@ Public Class ButtonwithNote
             Else
 
                 If Not Me.DesignMode Then
-                    If Environment.OSVersion.Version.Major >= 6 Then
+                    If Environment.OSVersion.Version.Major >= 6 And Environment.OSVersion.Platform = PlatformID.Win32NT Then
                         Me.Panel3.Visible = False
                         Me.panel1.Visible = True
                     Else

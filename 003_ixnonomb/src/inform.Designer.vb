@@ -13,7 +13,7 @@ Partial Class inform
     Private Sub InitializeComponent()
         Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(inform))
         Me.label1 = New System.Windows.Forms.Label
-        Me.textBox1 = New ixnono.TextBoxEx
+        Me.textBox1 = New ixnono.mb.TextBoxEx
         Me.button1 = New System.Windows.Forms.Button
         Me.button2 = New System.Windows.Forms.Button
         Me.panel1 = New System.Windows.Forms.Panel

@@ -54,7 +54,7 @@ Partial Public Class inform
         ' Escape and the close box also return Cancel. This method sets the flag but never clears
         ' it.
         If Me.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
-            ixnono.sharedclass.m_Canceled = True
+            ixnono.mb.sharedclass.m_Canceled = True
         End If
         Dim a As String = aaa
         a = aaa

@@ -29,9 +29,9 @@ Public Class ListViewEx
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Select Case m.Msg
             Case WM_CREATE
-                ' Major version 6 and above means Windows Vista or later; older systems keep the
-                ' default look.
-                If (m_UseVistaStyle And Environment.OSVersion.Version.Major >=6) Then
+                ' Major version 6 and above on Windows NT means Windows Vista or later; older systems
+                ' and other platforms keep the default look.
+                If (m_UseVistaStyle And Environment.OSVersion.Version.Major >=6 And Environment.OSVersion.Platform = PlatformID.Win32NT) Then
                     SetWindowTheme(Handle, "Explorer", Nothing)
                 End If
 

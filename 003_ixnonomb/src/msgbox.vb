@@ -285,14 +285,14 @@ Public Class msgbox
 
             ' The mapping depends on Buttonssetonlyleftacc at the moment Buttons is assigned.
             ' Changing that flag later does not remap the stored results. In this layout the
-            ' two-button sets and YesNoCancel are stored in reverse of the branch below, for
+            ' two-button sets, AbortRetryIgnore and YesNoCancel are stored in reverse of the branch below, for
             ' example OKCancel gives Cancel, OK.
             If m_buttonssetonlyleftacc = True Then
                 Select Case m_buttons
                     Case MessageBoxButtons.AbortRetryIgnore
-                        Btn2d = DialogResult.Abort
-                        Btn1d = DialogResult.Retry
-                        Btn3d = DialogResult.Ignore
+                        Btn3d = DialogResult.Abort
+                        Btn2d = DialogResult.Retry
+                        Btn1d = DialogResult.Ignore
                     Case MessageBoxButtons.OK
                         Btn1d = DialogResult.OK
                         Btn2d = DialogResult.None

@@ -1424,12 +1424,12 @@ Public Class sharedclass
         Return SendMessage(ProgressBar.Handle, sharedclass.LVM_GETHEADER, 0, 0)
     End Function
     Public Shared Sub SetTaskProgressStare(ByVal Form As Form, ByVal state As TaskBarState)
-        If Environment.OSVersion.Version.Major >= 7 OrElse (Environment.OSVersion.Version.Major = 6 And Environment.OSVersion.Version.Minor >= 1) Then
+        If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso (Environment.OSVersion.Version.Major >= 7 OrElse (Environment.OSVersion.Version.Major = 6 And Environment.OSVersion.Version.Minor >= 1)) Then
             SetTaskProgressStarex(Form, state)
         End If
     End Sub
     Public Shared Sub SetTaskProgressValue(ByVal Form As Form, ByVal current As UInt64, ByVal max As UInt64)
-        If Environment.OSVersion.Version.Major >= 7 OrElse (Environment.OSVersion.Version.Major = 6 And Environment.OSVersion.Version.Minor >= 1) Then
+        If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso (Environment.OSVersion.Version.Major >= 7 OrElse (Environment.OSVersion.Version.Major = 6 And Environment.OSVersion.Version.Minor >= 1)) Then
             SetTaskProgressValuex(Form, current, max)
         End If
     End Sub
