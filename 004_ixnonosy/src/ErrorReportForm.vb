@@ -119,6 +119,7 @@ Partial Class ErrorReportForm
             ret.Visible = True
             pb.Visible = False
             t2.Enabled = False
+            RemoveHandler wc.UploadValuesCompleted, AddressOf sendC
             Exit Sub
         End Try
         t2.Enabled = False

@@ -153,4 +153,25 @@ Friend Class expron
 			e.Handled = True
 		End If
 	End Sub
+
+	''' <summary>
+	''' 詳細を隠した大きさ(novarsize)と、syou の高さを足した詳細表示の大きさ(varsize)を決め、
+	''' 詳細を隠した状態で開く。varsize は MaximumSize を超えないようにする(超えると T1Tick が止まらない)。
+	''' </summary>
+	Public Sub ExpronLoad(ByVal sender As Object, ByVal e As EventArgs)
+		novarsize = Me.Size
+		varsize = New System.Drawing.Size(Me.Size.Width, Me.Size.Height + syou.Height)
+		If (Me.MaximumSize.Height > 0 AndAlso varsize.Height > Me.MaximumSize.Height) Then
+			varsize.Height = Me.MaximumSize.Height
+		End If
+		syou.Visible = False
+		she.Visible = True
+		If (rw IsNot Nothing) Then
+			If (rw.dsoftname <> "") Then
+				Me.Text = rw.dsoftname
+			Else
+				Me.Text = rw.prox
+			End If
+		End If
+	End Sub
 End Class

@@ -5,9 +5,6 @@ Imports System.Security
 Partial Public Class regwid
     Inherits System.Windows.Forms.Form
 
-    Private Const BkStop2 As String = "現在登録されているIDは、下記の理由により、使用を停止しています。" & vbCrLf
-    Private Const BkStop3 As String = vbCrLf & "もし、このIDを不正に入手した場合は直ちにこのIDの利用を中止して、正規版をお買い求め(あるいは無料登録)してください。" & vbCrLf & "万が一、正規ユーザーにもかかわらずこのメッセージが表示された場合は、お手数をおかけしますが製造者に連絡して、新しいIDを入手してください。" & vbCrLf & "この処置は不正利用軽減のためなので、ご理解とご協力をお願いいたします。"
-
 #Region "boubun l"
     ''' <summary>
     ''' Runs the start-up licence check. With noload True no registration is read and the current

@@ -3,18 +3,6 @@ Partial Public Class regwid
 
 #Region "初期設定"
 
-    Private Const UACBlock As String = "お使いのPCはUACが有効になっているため、このソフトの初期設定がそのままでは実行できません。" & vbNewLine & "この機能はセキュリティーを高めるため、管理者でログインしていてもユーザーの承認を得ない限り一般ユーザーの権限で作動するものです。" & vbNewLine & "そのため、仕組み上管理者権限が必要な初期設定を自動で行うことができません。この対策に、初期設定ツールで初期設定を行います。" & vbNewLine & "[OK]を押し、初期設定ツール(starttool.exe)の管理者権限での実行を承認してください。"
-    Private Const Failed As String = "初期設定が完了していないようです。これは、実行をキャンセルしたか、初期設定ツールの不具合です。" & vbNewLine & _
-"とりあえずこのアプリケーションの実行は続けますが、動作に支障が生じる恐れがあります。" & vbNewLine & _
-"正常に実行したい場合は、このソフトを再起動して、初期設定を正しく実行してください。" & vbNewLine & _
-"万が一初期設定が完了したにもかかわらずこのメッセージが表示される場合は、製造者へお問い合わせください。"
-    Private Const Failed2 As String = "初期設定が完了していないようです。これは、実行をキャンセルしたか、初期設定ツールの不具合です。" & vbNewLine & _
-"大変お手数をおかけしますが、本ソフトを再起動していただき、初期設定を実行しなおしてください。" & vbNewLine & _
-"このメッセージが表示された後で初期設定が完了した場合も、本ソフトを再起動してください。。" & vbNewLine & _
-"万が一初期設定が完了してソフトを再起動した後もこのメッセージが表示される場合は、製造者へお問い合わせください。"
-    Private Const BkStop2 As String = "現在登録されているIDは、下記の理由により、使用を停止しています。" & vbNewLine
-    Private Const BkStop3 As String = vbNewLine & "もし、このIDを不正に入手した場合は直ちにこのIDの利用を中止して、正規版をお買い求め(あるいは無料登録)してください。" & vbNewLine & "万が一、正規ユーザーにもかかわらずこのメッセージが表示された場合は、お手数をおかけしますが製造者に連絡して、新しいIDを入手してください。" & vbNewLine & "この処置は不正利用軽減のためなので、ご理解とご協力をお願いいたします。"
-
     Friend Sub chksub2()
         ' The expiry is reset on every run, so no earlier result survives a failed check.
         m_idexp = Date.MinValue

@@ -588,7 +588,7 @@ Partial Public Class regwid
                     _halfFlag = False
                     backbc = True
                     BackClick(sender, System.EventArgs.Empty)
-                    nextbc = False
+                    backbc = False
                 End If
             End If
             e.Handled = True
@@ -600,7 +600,7 @@ Partial Public Class regwid
                 _halfFlag = False
                 backbc = True
                 BackClick(sender, System.EventArgs.Empty)
-                nextbc = False
+                backbc = False
             End If
             e.Handled = True
             e.SuppressKeyPress = True
@@ -625,7 +625,7 @@ Partial Public Class regwid
                 _halfFlag = False
                 backbc = True
                 BackClick(sender, System.EventArgs.Empty)
-                nextbc = False
+                backbc = False
             End If
             _halfFlag = False
         End If

@@ -8,8 +8,6 @@ Imports System.Net.Mime
 Partial Public Class regwid
     Inherits System.Windows.Forms.Form
 
-    Private Const BkReg2 As String = "現在登録しようとしているるIDは、下記の理由により、使用を停止しています。" & vbCrLf
-
     ''' <summary>
     ''' This is the wizard's state machine. stepx is the tab index. a True means advance one page
     ''' after the Select. Cases that choose their own target set a to False.

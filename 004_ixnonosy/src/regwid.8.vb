@@ -890,8 +890,8 @@ Partial Public Class regwid
         Dim ex As New expron
 
 
-        If ex.ShowException(e, Me, False, False) Then
-            ' Keeps the application running when the report dialog returns True.
+        If ex.ShowException(e, Me, False, False) = exret.EX_CONTINUE Then
+            ' Keeps the application running when the report dialog returns EX_CONTINUE.
             e.ExitApplication = False
         Else
             e.ExitApplication = True
