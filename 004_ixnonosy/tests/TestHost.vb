@@ -2,7 +2,7 @@
 ''' Shared by the 004 tests: makes regwid as a host program does, for a product of its own (a unique
 ''' name under Software\ixnonoTest), and removes that product's registry keys again on Dispose.
 ''' test.sh gives the run a fresh HOME and MONO_REGISTRY_PATH; url points at the local server
-''' stand-in (stubs/server, IXNONO_SERVER_PORT or 18931), which a test that goes online starts.
+''' stand-in (stubs/server), which StubServer starts once per run.
 ''' </summary>
 Public NotInheritable Class TestHost
     Implements IDisposable
@@ -15,7 +15,6 @@ Public NotInheritable Class TestHost
     Public Const Licence As String = "テスト用の使用許諾契約書です。"
     Public Const SuiteLicence As String = "テスト用のスイート製品の使用許諾契約書です。"
     Public Const Policy As String = "テスト用のプライバシーポリシーです。"
-    Public Shared ReadOnly ServerUrl As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("IXNONO_SERVER_PORT"), "18931") & "/"
 
     Public ReadOnly Product As String
     Public ReadOnly WithSuite As Boolean
@@ -39,7 +38,7 @@ Public NotInheritable Class TestHost
     Public Function Another() As regwid
         Dim r As New regwid
         made.Add(r)
-        r.url = ServerUrl
+        r.url = StubServer.Url
         If WithSuite Then
             r.setup(Corp, Product, SenKeys, Codes, False, SystemId, Licence, Policy, noMsgBox:=True,
                     corp2:=Corp, prod2:=Product & "S", iden2:=SenKeys, codn2:=Codes, sidx2:=SuiteSystemId, lic2x:=SuiteLicence)
