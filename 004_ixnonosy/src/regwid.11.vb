@@ -39,11 +39,16 @@ Partial Public Class regwid
         Dim path As String = regpath
         If machine Then path = regpath1
         ' WriteRegistryString has no kaiseM switch, so the HKLM write that kaiseM reads is done here.
-        If kaiseM And Not userD Then
-            regtool.strregsetm(path, name, CStr(value))
-        Else
-            WriteRegistryString(path, name, CStr(value), userD)
-        End If
+        Try
+            If kaiseM And Not userD Then
+                regtool.strregsetm(path, name, CStr(value))
+            Else
+                WriteRegistryString(path, name, CStr(value), userD)
+            End If
+        Catch ex As System.Security.SecurityException
+            ' Mono reports a key that may not be written as SecurityException.
+            Throw New UnauthorizedAccessException(ex.Message, ex)
+        End Try
     End Sub
 
     ''' <summary>
@@ -287,7 +292,7 @@ Partial Public Class regwid
             If m_EditonName2_s IsNot Nothing Then
                 Return EditonNameAt(m_EditonName2_s, editon)
             End If
-            If m_SwLank_pLank IsNot Nothing Then
+            If m_SwLank_pLank IsNot Nothing AndAlso editon >= 0 Then
                 Return EditonNameAt(m_EditonName1, lank_sp)
             End If
         End If

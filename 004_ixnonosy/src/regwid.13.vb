@@ -147,7 +147,17 @@ Partial Public Class regwid
         End Try
 
         ' The response is parsed before the client is disposed and the stream closed.
-        Dim irs As InternetResualtSet = processAuthResponce(s, Me.inetchkey, False)
+        Dim irs As InternetResualtSet
+        Try
+            irs = processAuthResponce(s, Me.inetchkey, False)
+        Catch ex As Exception
+            Me.stepx = 6
+            Me.cancel.Enabled = True
+            Me._pollTimer2.Enabled = True
+            Me._webClient.Dispose()
+            Me.expstri = ex.ToString
+            Exit Sub
+        End Try
         Try
             Me._webClient.CancelAsync()
         Catch
