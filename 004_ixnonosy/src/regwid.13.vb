@@ -115,6 +115,17 @@ Partial Public Class regwid
     ''' checkd and checkkey, which inetok clears for a release, are written back before the reply is
     ''' read; a success then clears ahon.
     ''' </summary>
+    ''' <summary>
+    ''' inetokdone's request or reply failed: page 6 with the details, Cancel enabled again.
+    ''' </summary>
+    Private Sub inetokfailed(ByVal ex As Exception)
+        Me.stepx = 6
+        Me.cancel.Enabled = True
+        Me._pollTimer2.Enabled = True
+        Me._webClient.Dispose()
+        Me.expstri = ex.ToString
+    End Sub
+
     Public Sub inetokdone(ByVal sender As Object, ByVal e As System.Net.OpenReadCompletedEventArgs)
         Me.ipused = False
         Me._internetTimeoutTimer.Enabled = False
@@ -124,25 +135,13 @@ Partial Public Class regwid
         Try
             s = e.Result
         Catch ex As System.Net.WebException
-            Me.stepx = 6
-            Me.cancel.Enabled = True
-            Me._pollTimer2.Enabled = True
-            Me._webClient.Dispose()
-            Me.expstri = ex.ToString
+            inetokfailed(ex)
             Exit Sub
         Catch ex As System.Net.Sockets.SocketException
-            Me.stepx = 6
-            Me.cancel.Enabled = True
-            Me._pollTimer2.Enabled = True
-            Me._webClient.Dispose()
-            Me.expstri = ex.ToString
+            inetokfailed(ex)
             Exit Sub
         Catch ex As Reflection.TargetInvocationException
-            Me.stepx = 6
-            Me.cancel.Enabled = True
-            Me._pollTimer2.Enabled = True
-            Me._webClient.Dispose()
-            Me.expstri = ex.ToString
+            inetokfailed(ex)
             Exit Sub
         End Try
 
@@ -151,11 +150,7 @@ Partial Public Class regwid
         Try
             irs = processAuthResponce(s, Me.inetchkey, False)
         Catch ex As Exception
-            Me.stepx = 6
-            Me.cancel.Enabled = True
-            Me._pollTimer2.Enabled = True
-            Me._webClient.Dispose()
-            Me.expstri = ex.ToString
+            inetokfailed(ex)
             Exit Sub
         End Try
         Try
