@@ -317,17 +317,12 @@ Public Class enc
     ''' <param name="KeySize">鍵のサイズビット単位、省略可能</param>
     Public Shared Sub CreateKeys(ByRef publicKey As String, _
         ByRef privateKey As String, Optional ByVal KeySize As Integer = 0)
-        'CspParameters オブジェクトを作成する
-        Dim cspParams As New CspParameters()
-        '鍵をコンテナに保存する設定にする
-        cspParams.Flags = CspProviderFlags.UseMachineKeyStore
-
         '暗号化プロバイダの作成
         Dim rsaCSP As RSACryptoServiceProvider
         If KeySize < 384 Then
-            rsaCSP = New RSACryptoServiceProvider(cspParams)
+            rsaCSP = New RSACryptoServiceProvider()
         Else
-            rsaCSP = New RSACryptoServiceProvider(KeySize, cspParams)
+            rsaCSP = New RSACryptoServiceProvider(KeySize)
         End If
 
         '公開鍵と秘密鍵を表すXMLを取得する

@@ -170,14 +170,14 @@ Public Class wtool
 		Dim no As Integer
 
 		regkey1 = My.Computer.Registry.CurrentUser.OpenSubKey( _
-					   "Software\" & comp & "\" & sname & "\", False)
+					   "Software\" & comp & "\" & sname, False)
 
 		If regkey1 Is Nothing Then
 			regkey1 = My.Computer.Registry.CurrentUser.CreateSubKey( _
-		  "Software\" & comp & "\" & sname & "\")
+		  "Software\" & comp & "\" & sname)
 			regkey1.Close()
 			regkey1 = My.Computer.Registry.CurrentUser.OpenSubKey( _
-					   "Software\" & comp & "\" & sname & "\", False)
+					   "Software\" & comp & "\" & sname, False)
 		End If
 
 		no = CInt(regkey1.GetValue("Th", 0))

@@ -44,7 +44,14 @@ Public Class EncTests
     <Fact>
     Public Sub RsaEncryptDecryptNeedsPrivateKey()
         Dim pub2 As String = Nothing, pri2 As String = Nothing
+        ' 鍵はどの鍵ストアにも残さない (Mono: machine と user の keypairs)
+        Dim stores As String() = {System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), ".mono", "keypairs"),
+                                  System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono", "keypairs")}
+        Dim count = Function() stores.Sum(Function(d) If(System.IO.Directory.Exists(d), System.IO.Directory.GetFiles(d).Length, 0))
+        Dim before As Integer = count()
         enc.CreateKeys(pub2, pri2)
+        enc.CreateKeys(pub2, pri2, 1024)
+        Assert.Equal(before, count())
         Assert.Contains("<Modulus>", pub2)
         Assert.Contains("<D>", pri2)
         Assert.DoesNotContain("<D>", pub2)
@@ -335,11 +342,14 @@ Public Class RegistryTests
     <Fact>
     Public Sub ToolStripThemeIsSavedAndApplied()
         Try
+            ' 一度読んだ後に保存したテーマも、同じプロセスの次の themel が読む
+            wtool.themel(cop, "s")
             wtool.sevetheme(3, cop, "s")
             wtool.themel(cop, "s")
             Assert.Equal(ToolStripManagerRenderMode.System, ToolStripManager.RenderMode)
             Assert.False(ToolStripManager.VisualStylesEnabled)
-            wtool.settheme(1)
+            wtool.sevetheme(1, cop, "s")
+            wtool.themel(cop, "s")
             Assert.Equal(ToolStripManagerRenderMode.Professional, ToolStripManager.RenderMode)
             Assert.False(ToolStripManager.VisualStylesEnabled)
             wtool.settheme(2)
