@@ -67,7 +67,7 @@ Public Class ProgressBarEx
      DefaultValue(BarState.Normal)> _
     Public Property State() As BarState
         Get
-            If System.Environment.OSVersion.Version.Major >= 6 Then
+            If System.Environment.OSVersion.Version.Major >= 6 And System.Environment.OSVersion.Platform = PlatformID.Win32NT Then
                 Return sharedclass.GetState(Me)
             Else
                 Return m_State

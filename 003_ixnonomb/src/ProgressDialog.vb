@@ -185,6 +185,9 @@ Public Class ProgressDialog
         form = New progress
         AddHandler form.Closing, AddressOf form_Closing
         AddHandler form.Activated, AddressOf form_Activated
+        ' Show の前に設定された値をフォームに反映する
+        SetTitle() : SetMessage() : SetPbMuq() : SetPbState() : SetTopMost()
+        SetProgressMinimum() : SetProgressMaximun() : SetProgressValue()
         'オーナーフォーム有り
         If Not ownerForm Is Nothing Then
             form.StartPosition = System.Windows.Forms.FormStartPosition.Manual

@@ -26,9 +26,9 @@ Public Class buttonex
         End Get
         Set(ByVal value As Boolean)
 
-            ' At run time on Windows versions before 6, setting True is ignored and the field
-            ' keeps its old value. The designer always stores the value.
-            If Environment.OSVersion.Version.Major < 6 And value = True And Not DesignMode Then
+            ' At run time on Windows versions before 6 and off Windows, setting True is ignored and
+            ' the field keeps its old value. The designer always stores the value.
+            If (Environment.OSVersion.Version.Major < 6 Or Environment.OSVersion.Platform <> PlatformID.Win32NT) And value = True And Not DesignMode Then
             Else
                 m_usenote = value
                 ' Style bits are read only when the window is created, so the handle must be

@@ -4,6 +4,7 @@ Public Class ControlTests
         Using f As New Form, cb As New ComboBoxEx, bx As New buttonex, pb As New ProgressBarEx
             cb.CueBanner = "検索語を入力"
             bx.Text = "実行"
+            bx.Usenote = True
             bx.Note = "説明"
             bx.SplitButton = True
             bx.ShiledShow = True
@@ -18,6 +19,10 @@ Public Class ControlTests
             ' A new style makes a new handle; the cue banner is kept for it.
             Assert.Equal("検索語を入力", cb.CueBanner)
             Assert.Equal(40, pb.Value)
+            Assert.Equal("説明", bx.Note)
+            Assert.Equal(BarState.Paused, pb.State)
+            pb.State = BarState.Error
+            Assert.Equal(BarState.Error, pb.State)
             Assert.True(bx.Visible And pb.Visible)
         End Using
     End Sub

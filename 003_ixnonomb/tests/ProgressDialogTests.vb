@@ -2,13 +2,22 @@ Public Class ProgressDialogTests
     <Fact>
     Public Sub ShowsMessageAndValueThenCloses()
         Dim pd As New ProgressDialog
+        ' Show の前に設定した値を表示する
+        pd.Title = "コピー"
+        pd.Message = "準備しています"
+        pd.Maximum = 200
+        pd.Value = 150
         pd.PbMuq = False
         pd.Show()
+        Dim f As Form = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Name = "progress")
+        Dim shownNow = Function() CType(f.Invoke(New Func(Of String())(Function()
+                                                                           Dim pb As ProgressBar = CType(Ui.Find(f, "progressBar1"), ProgressBar)
+                                                                           Return New String() {f.Text, Ui.Find(f, "label1").Text, pb.Maximum.ToString(), pb.Value.ToString(), pb.Style.ToString()}
+                                                                       End Function)), String())
+        Assert.Equal(New String() {"コピー", "準備しています", "200", "150", "Continuous"}, shownNow())
         pd.Message = "処理しています"
         pd.Value = 40
-        Dim f As Form = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Name = "progress")
-        Dim shown As String() = CType(f.Invoke(New Func(Of String())(Function() New String() {Ui.Find(f, "label1").Text, CType(Ui.Find(f, "progressBar1"), ProgressBar).Value.ToString()})), String())
-        Assert.Equal(New String() {"処理しています", "40"}, shown)
+        Assert.Equal(New String() {"コピー", "処理しています", "200", "40", "Continuous"}, shownNow())
         Assert.False(pd.Closing)
 
         pd.Close()
