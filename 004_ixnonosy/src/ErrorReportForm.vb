@@ -33,7 +33,7 @@ Partial Class ErrorReportForm
             If Uri.TryCreate(url.Text, UriKind.Absolute, target) AndAlso _
                (target.Scheme = Uri.UriSchemeHttp OrElse target.Scheme = Uri.UriSchemeHttps) Then
                 Try
-                    System.Diagnostics.Process.Start(target.AbsoluteUri)
+                    regwid.OpenPage(target.AbsoluteUri)
                     opened = True
                 Catch
                 End Try

@@ -448,34 +448,24 @@ Partial Public Class regwid
     End Function
 
     ''' <summary>
-    ''' 古い形式のID全体(今の製品の SenKeys, VAKey, _codes で): 5 グループで、先頭が SenKeys か VAKey のどれかで、
-    ''' 最後のグループが前の 4 グループとそのエディションのコードキーから決まる検査グループと同じ。
+    ''' 古い形式のID全体(今の製品の SenKeys, VAKey で)。
     ''' </summary>
     Friend Function chkid(ByVal groups() As String) As Boolean
-        Return chkidcore(groups, SenKeys, VAKey, _codes)
+        Return chkidcore(groups, SenKeys, VAKey)
     End Function
 
-    Private Function chkidcore(ByVal groups() As String, ByVal senx() As String, ByVal vakx() As String, ByVal codesx() As String) As Boolean
+    ''' <summary>
+    ''' 代わりのもの(stand-in): 古い形式のIDの本当の検査はメーカーのもので手に入らない。キーのデコーダー
+    ''' (stubs/licdecoder.c)と同じく、呼び出し元の前提とする形(list の文字の 5 グループ、先頭が SenKeys か
+    ''' VAKey)を調べた後、どのIDも通さない。
+    ''' </summary>
+    Private Function chkidcore(ByVal groups() As String, ByVal senx() As String, ByVal vakx() As String) As Boolean
         If groups Is Nothing OrElse groups.Length <> 5 Then Return False
         For Each g As String In groups
             If Not chkd(g) Then Return False
         Next
-        Dim link As Integer = 0
-        Dim vl As Boolean = False
-        If senx IsNot Nothing Then
-            link = Array.IndexOf(senx, groups(0)) + 1
-        End If
-        If link = 0 AndAlso vakx IsNot Nothing Then
-            link = Array.IndexOf(vakx, groups(0)) + 1
-            vl = True
-        End If
-        If link = 0 Then Return False
-        Dim codek As String = ""
-        If Not vl AndAlso codesx IsNot Nothing AndAlso link <= codesx.Length AndAlso codesx(link - 1) IsNot Nothing Then
-            codek = codesx(link - 1)
-        End If
-        Dim chk As String = hashgroups("id" & vbTab & String.Join("-", groups, 0, 4) & vbTab & codek, 1)
-        Return groups(4) = chk
+        If Array.IndexOf(If(senx, New String() {}), groups(0)) < 0 AndAlso Array.IndexOf(If(vakx, New String() {}), groups(0)) < 0 Then Return False
+        Return False
     End Function
 
     ''' <summary>
@@ -530,7 +520,6 @@ Partial Public Class regwid
     Private Function chkiddx(ByVal work As String, ByVal sndx As Boolean, ByRef useVA As Boolean, ByRef idExp As Date, ByRef channel As Integer) As Integer
         Dim senx() As String = If(sndx, SecondarySenKeys, PrimarySenKeys)
         Dim vakx() As String = If(sndx, m_VAKey2, m_VAKey1)
-        Dim codesx() As String = If(sndx, SecondaryCodeKeys, PrimaryCodeKeys)
         Dim serial As String = If(sndx, SecondarySerialId, PrimarySerialId)
         Dim rank As Integer = 0
         Dim vl As Boolean = False
@@ -554,7 +543,7 @@ Partial Public Class regwid
                 idExp = exp
             Else
                 Dim groups() As String = toWorkId(work).Split("-"c)
-                If Not chkidcore(groups, senx, vakx, codesx) Then Return 0
+                If Not chkidcore(groups, senx, vakx) Then Return 0
                 rank = chklank(groups(0), sndx, vl)
                 idExp = Date.MaxValue
             End If

@@ -123,7 +123,19 @@ Partial Public Class regwid
     ''' </summary>
     Friend Sub LinkLabel4LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         If ActUrlBox.Text <> "" Then
-            System.Diagnostics.Process.Start(ActUrlBox.Text)
+            OpenPage(ActUrlBox.Text)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens a page in the browser. Off Windows, Mono cannot start a URL itself, so the address goes
+    ''' to xdg-open.
+    ''' </summary>
+    Friend Shared Sub OpenPage(ByVal address As String)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            System.Diagnostics.Process.Start(address)
+        Else
+            System.Diagnostics.Process.Start("xdg-open", """" & address & """")
         End If
     End Sub
 

@@ -490,7 +490,7 @@ Partial Public Class regwid
         End If
         ' The script name is appended straight to url, so url must end with a path separator.
         Dim url1 As String = url + "moritapi2.php?sid=" + xsid
-        System.Diagnostics.Process.Start(url1)
+        OpenPage(url1)
     End Sub
     Public Sub showpayurl(ByVal lan As String, ByVal olke As String, ByVal oll As String, ByVal olp As String, Optional ByVal swid As Boolean = False)
 
@@ -502,7 +502,7 @@ Partial Public Class regwid
             xsid = PrimarySerialId
         End If
         Dim url1 As String = url + "moritapi2.php?sid=" + xsid + "&rank=" + lan + "&ke=" + olke + "&zra=" + oll + "&pin=" + olp
-        System.Diagnostics.Process.Start(url1)
+        OpenPage(url1)
     End Sub
 
 

@@ -125,6 +125,8 @@ Public Class CodesTests
                 Xunit.Assert.Equal(0, channel)
             Next
             rw.Newd = False
+            ' The old-format check refuses it too, though its first group is one of the SenKeys.
+            Xunit.Assert.False(rw.chkid(WellFormedId.Split("-"c)))
             ' Nor does the decoder stand-in accept a key, and "not" as the expected number is no error.
             Xunit.Assert.Equal(-1, rw.ToLCode(WellFormedId, True, "not", True))
             Xunit.Assert.Equal(-1, rw.ToLCode(WellFormedId, True, "12345", True))

@@ -66,7 +66,8 @@ Public Class WizardTests
             rw.Show()
             Pump()
             Click(rw, "nextb")
-            Field(Of MaskedTextBox)(rw, "_idBox").Text = "B7C8D-E9F2G-H3J4K-L5M6N-P7Q8R"
+            ' Its first group is one of the product's SenKeys.
+            Field(Of MaskedTextBox)(rw, "_idBox").Text = TestHost.SenKeys(0) & "-E9F2G-H3J4K-L5M6N-P7Q8R"
             ' The form of the ID passes, so it can be sent.
             Xunit.Assert.Equal("IDを確認しました。", Field(Of Label)(rw, "idininfo").Text)
             Xunit.Assert.True(Field(Of Button)(rw, "nextb").Enabled)
@@ -83,8 +84,20 @@ Public Class WizardTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The purchase link opens BuyLic, whose purchase button opens the purchase page with the chosen
+    ''' edition and upgrade details. There is no browser here: an xdg-open put first on the PATH
+    ''' records the address that it is given.
+    ''' </summary>
     <Xunit.Fact>
-    Public Sub Wizard_PurchaseLinkOpensBuyLic()
+    Public Sub Wizard_PurchaseLinkOpensBuyLicAndItsPage()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "xdgopen" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim opened As String = IO.Path.Combine(dir, "opened")
+        IO.File.WriteAllText(IO.Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > ""$0.part"" && mv ""$0.part"" """ & opened & """" & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(dir, "xdg-open")).WaitForExit()
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & path)
         Using h As New TestHost()
             Dim rw As regwid = h.Rw
             rw.Allowbuy1 = New Boolean() {False, True, False}
@@ -93,6 +106,7 @@ Public Class WizardTests
             Click(rw, "nextb")
             Dim owner As regwid = Nothing
             Dim canBuy As Boolean = False
+            Dim zra As Integer
             Dim t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
@@ -100,17 +114,33 @@ Public Class WizardTests
                                            t.Stop()
                                            owner = Field(Of regwid)(f, "Registration")
                                            canBuy = Field(Of Button)(f, "button1").Enabled
+                                           Field(Of CheckBox)(f, "checkBox1").Checked = True
+                                           Field(Of TextBox)(f, "textBox1").Text = "UPKEY"
+                                           Field(Of TextBox)(f, "textBox2").Text = "1234"
+                                           zra = Field(Of ComboBox)(f, "EditonB2").SelectedIndex
+                                           Field(Of Button)(f, "button1").PerformClick()
                                            f.Close()
                                        End If
                                    Next
                                End Sub
             t.Start()
-            Invoke(rw, "LinkLabel1LinkClicked", rw, New LinkLabelLinkClickedEventArgs(Nothing))
-            t.Stop()
-            t.Dispose()
-            Xunit.Assert.Same(rw, owner)
-            Xunit.Assert.True(canBuy)
-            rw.Close()
+            Try
+                Invoke(rw, "LinkLabel1LinkClicked", rw, New LinkLabelLinkClickedEventArgs(Nothing))
+                Dim sw As Stopwatch = Stopwatch.StartNew()
+                While Not IO.File.Exists(opened) AndAlso sw.ElapsedMilliseconds < 10000
+                    Threading.Thread.Sleep(50)
+                End While
+                Xunit.Assert.Same(rw, owner)
+                Xunit.Assert.True(canBuy)
+                ' The one edition on sale is edition 2.
+                Xunit.Assert.Equal(StubServer.Url & "moritapi2.php?sid=" & TestHost.SystemId & "&rank=2&ke=UPKEY&zra=" & zra & "&pin=1234", IO.File.ReadAllText(opened))
+            Finally
+                t.Stop()
+                t.Dispose()
+                Environment.SetEnvironmentVariable("PATH", path)
+                IO.Directory.Delete(dir, True)
+                rw.Close()
+            End Try
         End Using
     End Sub
 
