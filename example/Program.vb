@@ -15,7 +15,8 @@ Module Program
 
         rw = New ixnono.sy.regwid
         rw.url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("IXNONO_SERVER_PORT"), "18931") & "/"
-        rw.EditonName1 = {"スタンダード", "プロフェッショナル", "エンタープライズ"}
+        ' Indexed by edition number; 0 is no edition.
+        rw.EditonName1 = {"未登録", "スタンダード", "プロフェッショナル", "エンタープライズ"}
         rw.Dsoftname1 = "ixnono デモ"
         rw.Dmaker1 = "ixnono デモ商会"
         rw.Allowbuy1 = {True, True, False}

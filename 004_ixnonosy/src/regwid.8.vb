@@ -946,6 +946,25 @@ Partial Public Class regwid
             mutex = New Mutex(True, "SySys:" + regpath.Replace("Wow6432Node\", "").Replace("\", ","), mutexBool)
         End Try
 
+        ' Under Mono a named mutex exists only in its own process. Off Windows, an exclusive lock on a
+        ' file named after it, held until unlock and freed when its process ends, tells whether
+        ' another process holds the lock: if so, this mutex is given up again and the call refused.
+        If mutexBool AndAlso Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+            Dim dir As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+            IO.Directory.CreateDirectory(dir)
+            lockFile = New IO.FileStream(IO.Path.Combine(dir, "SySys:" + regpath.Replace("Wow6432Node\", "").Replace("\", ",") + ".lock"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            Try
+                lockFile.Lock(0, 1)
+            Catch ex As IO.IOException
+                lockFile.Close()
+                lockFile = Nothing
+                mutex.ReleaseMutex()
+                mutex.Close()
+                mutex = Nothing
+                Return False
+            End Try
+        End If
+
         ' mutexBool is True only if this call created the mutex. Refusal needs both an existing
         ' mutex and ActLock="1", so a stale "1" left by a process that ended is overridden once
         ' the mutex is new.
@@ -974,6 +993,10 @@ Partial Public Class regwid
             Return True
         End If
         WriteRegistryString(regpath, "ActLock", "0")
+        If lockFile IsNot Nothing Then
+            lockFile.Close()
+            lockFile = Nothing
+        End If
 
         If mutex IsNot Nothing Then
             Try

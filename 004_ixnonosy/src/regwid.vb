@@ -393,6 +393,8 @@ Partial Public Class regwid
     ''' thread throws ApplicationException.
     ''' </summary>
     Private mutex As System.Threading.Mutex
+    ''' <summary>Off Windows: the file lock that stands for the mutex across processes (see TryLock).</summary>
+    Private lockFile As IO.FileStream
 #End Region
 
     ''' <summary>

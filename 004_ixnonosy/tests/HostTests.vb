@@ -244,6 +244,36 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
+    ''' Job 42 across programs: while another process (tests/LockHolder) holds the lock, this one's
+    ''' TryLock is False and lockgui warns; once it unlocks, this one gets the lock.
+    ''' </summary>
+    <Xunit.Fact>
+    Public Sub TryLock_HeldByAnotherProcess()
+        Using h As New TestHost()
+            Dim args As String = String.Join(" ", TestHost.Corp, h.Product, String.Join(",", TestHost.SenKeys), String.Join(",", TestHost.Codes), TestHost.SystemId)
+            Dim psi As New ProcessStartInfo("mono", "LockHolder.exe " & args) With {
+                .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True,
+                .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
+            Using other As Process = Process.Start(psi)
+                Xunit.Assert.Equal("locked", other.StandardOutput.ReadLine())
+                Xunit.Assert.False(h.Rw.TryLock())
+                Dim warned As String = Nothing
+                WithDialog(Sub() Xunit.Assert.False(h.Rw.lockgui()),
+                           Function(f)
+                               warned = AllText(f)
+                               f.Close()
+                               Return True
+                           End Function)
+                Xunit.Assert.Contains(ResourceStrings.GetText("Locking_Body"), warned)
+                other.StandardInput.WriteLine()
+                Xunit.Assert.Equal("unlocked", other.StandardOutput.ReadLine())
+                other.WaitForExit()
+                Xunit.Assert.True(h.Rw.TryLock())
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Job 43: values under the product's key (userD: the machine's), and the product list under
     ''' regpath\softList that a suite's programs share. The list lives under HKLM, so the host sets
     ''' mah. The key is given the ACLSeted marker that checkACLReg writes on Windows (not on Unix).
