@@ -111,11 +111,6 @@ Partial Public Class regwid
     End Function
 
     ''' <summary>
-    ''' Completion handler for inetok, inetstdone's twin for the authorisation reply. As in ninsyo,
-    ''' checkd and checkkey, which inetok clears for a release, are written back before the reply is
-    ''' read; a success then clears ahon.
-    ''' </summary>
-    ''' <summary>
     ''' inetokdone's request or reply failed: page 6 with the details, Cancel enabled again.
     ''' </summary>
     Private Sub inetokfailed(ByVal ex As Exception)
@@ -126,6 +121,31 @@ Partial Public Class regwid
         Me.expstri = ex.ToString
     End Sub
 
+    ''' <summary>
+    ''' After a reply has been read (inetstdone, inetokdone): cancels and disposes _webClient and
+    ''' closes the reply stream; a failure in any of these is ignored.
+    ''' </summary>
+    Private Sub endWebRead(ByVal s As System.IO.Stream)
+        Try
+            Me._webClient.CancelAsync()
+        Catch
+        End Try
+        Try
+            Me._webClient.Dispose()
+        Catch
+        End Try
+        Try
+            s.Close()
+            s.Dispose()
+        Catch
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Completion handler for inetok, inetstdone's twin for the authorisation reply. As in ninsyo,
+    ''' checkd and checkkey, which inetok clears for a release, are written back before the reply is
+    ''' read; a success then clears ahon.
+    ''' </summary>
     Public Sub inetokdone(ByVal sender As Object, ByVal e As System.Net.OpenReadCompletedEventArgs)
         Me.ipused = False
         Me._internetTimeoutTimer.Enabled = False
@@ -153,19 +173,7 @@ Partial Public Class regwid
             inetokfailed(ex)
             Exit Sub
         End Try
-        Try
-            Me._webClient.CancelAsync()
-        Catch
-        End Try
-        Try
-            Me._webClient.Dispose()
-        Catch
-        End Try
-        Try
-            s.Close()
-            s.Dispose()
-        Catch
-        End Try
+        endWebRead(s)
         RemoveHandler Me._webClient.OpenReadCompleted, AddressOf Me.inetokdone
         Select Case irs.Resualt
             Case InternetResualt.NoError, InternetResualt.NoErrorUnAuth

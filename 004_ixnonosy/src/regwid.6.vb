@@ -755,21 +755,7 @@ bkMsgShow(nBkns) & "(" & nBkns & ")" & _
 
         ' The response is parsed before the client is disposed and the stream closed.
         Dim irs As InternetResualtSet = processMCHResponce(s)
-        Try
-            Me._webClient.CancelAsync()
-        Catch
-
-        End Try
-        Try
-            Me._webClient.Dispose()
-        Catch
-
-        End Try
-        Try
-            s.Close()
-            s.Dispose()
-        Catch
-        End Try
+        endWebRead(s)
         If Me._inetClearFlag = True Then
             Me.backs = 13
         End If

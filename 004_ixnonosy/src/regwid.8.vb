@@ -940,10 +940,11 @@ Partial Public Class regwid
         End If
 
         Dim mutexBool As Boolean = False
+        Dim mutexName As String = "SySys:" + regpath.Replace("Wow6432Node\", "").Replace("\", ",")
         Try
-            mutex = New Mutex(True, "SySys:" + regpath.Replace("Wow6432Node\", "").Replace("\", ","), mutexBool)
+            mutex = New Mutex(True, mutexName, mutexBool)
         Catch ex As AbandonedMutexException
-            mutex = New Mutex(True, "SySys:" + regpath.Replace("Wow6432Node\", "").Replace("\", ","), mutexBool)
+            mutex = New Mutex(True, mutexName, mutexBool)
         End Try
 
         ' Under Mono a named mutex exists only in its own process. Off Windows, an exclusive lock on a
@@ -952,7 +953,7 @@ Partial Public Class regwid
         If mutexBool AndAlso Environment.OSVersion.Platform <> PlatformID.Win32NT Then
             Dim dir As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
             IO.Directory.CreateDirectory(dir)
-            lockFile = New IO.FileStream(IO.Path.Combine(dir, "SySys:" + regpath.Replace("Wow6432Node\", "").Replace("\", ",") + ".lock"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            lockFile = New IO.FileStream(IO.Path.Combine(dir, mutexName + ".lock"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
             Try
                 lockFile.Lock(0, 1)
             Catch ex As IO.IOException
