@@ -12,9 +12,9 @@ Public Class RSA
 		
 		While p
 		h = h Mod n
-		If p Mod 2 = 1 Then res = (res * h) Mod n
+		If p Mod 2 = 1 Then res = CLng(New Numerics.BigInteger(res) * h Mod n)
 		p \= 2
-		h *= h
+		h = CLng(New Numerics.BigInteger(h) * h Mod n)
     End While
 		
 		Return res

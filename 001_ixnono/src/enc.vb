@@ -11,7 +11,7 @@ Public Class enc
     ''' <returns>作成された署名</returns>
     Public Shared Function CreateDigitalSignaturei(ByVal message As Long, _
         ByVal privateKey As String) As String
-        Return CreateDigitalSignaturei(message, privateKey, "AES")
+        Return CreateDigitalSignaturei(message, privateKey, "SHA1")
     End Function
 
     ''' <summary>
@@ -23,11 +23,11 @@ Public Class enc
     ''' <returns>正しい署名ならばTrue</returns>
     Public Shared Function VerifyDigitalSignaturei(ByVal message As Long, _
         ByVal signature As String, ByVal publicKey As String) As Boolean
-        Return VerifyDigitalSignaturei(message, signature, publicKey, "AES")
+        Return VerifyDigitalSignaturei(message, signature, publicKey, "SHA1")
     End Function
     Public Shared Function CreateDigitalSignaturei(ByVal message As Long, _
     ByVal privateKey As String, ByVal HashAlgorithm As String) As String
-        Return CreateDigitalSignatureb(BitConverter.GetBytes(message), privateKey, HashAlgorithm)
+        Return CreateDigitalSignatureb(Security.Cryptography.HashAlgorithm.Create(HashAlgorithm).ComputeHash(BitConverter.GetBytes(message)), privateKey, HashAlgorithm)
     End Function
 
     ''' <summary>
@@ -39,7 +39,7 @@ Public Class enc
     ''' <returns>正しい署名ならばTrue</returns>
     Public Shared Function VerifyDigitalSignaturei(ByVal message As Long, _
         ByVal signature As String, ByVal publicKey As String, ByVal HashAlgorithm As String) As Boolean
-        Return VerifyDigitalSignatureb(BitConverter.GetBytes(message), signature, publicKey, HashAlgorithm)
+        Return VerifyDigitalSignatureb(Security.Cryptography.HashAlgorithm.Create(HashAlgorithm).ComputeHash(BitConverter.GetBytes(message)), signature, publicKey, HashAlgorithm)
     End Function
     ''' <summary>
     ''' 指定された秘密鍵を使用して、文字列のデジタル署名を作成する
@@ -49,7 +49,7 @@ Public Class enc
     ''' <returns>作成された署名</returns>
     Public Shared Function CreateDigitalSignatureb(ByVal message As Byte(), _
         ByVal privateKey As String) As String
-        Return CreateDigitalSignatureb(message, privateKey, "AES")
+        Return CreateDigitalSignatureb(message, privateKey, "SHA1")
     End Function
 
     ''' <summary>
@@ -61,7 +61,7 @@ Public Class enc
     ''' <returns>正しい署名ならばTrue</returns>
     Public Shared Function VerifyDigitalSignatureb(ByVal message As Byte(), _
         ByVal signature As String, ByVal publicKey As String) As Boolean
-        Return VerifyDigitalSignatureb(message, signature, publicKey, "AES")
+        Return VerifyDigitalSignatureb(message, signature, publicKey, "SHA1")
     End Function
     ''' <summary>
     ''' 指定された秘密鍵を使用して、文字列のデジタル署名を作成する
@@ -598,15 +598,17 @@ Public Class enc
         Dim outFs As New StreamWriter(outFileName, False, System.Text.Encoding.GetEncoding("sjis"))
         Dim reader As New StreamReader(encStream, System.Text.Encoding.GetEncoding("sjis"))
 
-        '復号化されたデータを書き込む
-        outFs.Write(reader.ReadToEnd())
-        outFs.Flush()
-
-        'ストリームを閉じる
-        reader.Close()
-        outFs.Close()
-        encStream.Close()
-        inFs.Close()
+        Try
+            '復号化されたデータを書き込む
+            outFs.Write(reader.ReadToEnd())
+            outFs.Flush()
+        Finally
+            'ストリームを閉じる
+            reader.Close()
+            outFs.Close()
+            encStream.Close()
+            inFs.Close()
+        End Try
     End Sub
 
     ''' <summary>

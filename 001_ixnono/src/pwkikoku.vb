@@ -72,6 +72,7 @@ Public Class pwkikoku
 			If auth Then
 				pw = opw
 			Else
+				regkey2.Close()
 				Return Nothing
 			End If
 		End If
@@ -126,7 +127,7 @@ Public Class pwkikoku
 
 		For i As Integer = 0 To regkey2.ValueCount - 1
 			If ky(i).Length < 3 Then
-				i += 1
+				Continue For
 			End If
 			If ky(i).Substring(ky(i).Length - 3) = "key" Then
 				If Not noretmd5 Or (noretmd5 And Not CBool(regkey2.GetValue(ky(i).Substring(0, ky(i).Length - 3) & "enc"))) Then
@@ -136,6 +137,7 @@ Public Class pwkikoku
 				End If
 			End If
 		Next
+		regkey2.Close()
 		Return allkey
 	End Function
 	''' <summary>
@@ -159,6 +161,7 @@ Public Class pwkikoku
 			If auth Then
 				pw = opw
 			Else
+				regkey2.Close()
 				Exit Sub
 			End If
 		End If
@@ -215,7 +218,7 @@ Public Class pwkikoku
 					str = pwkikoku.pwkiokure(k, comp, sname, False, opw, True)
 					If str = Nothing Then
 						str = pwkikoku.pwkiokure(k, comp, sname, True, opw, True)
-						pwkikoku.pwkioku(k, str, comp, sname, True, pw)
+						If str IsNot Nothing Then pwkikoku.pwkioku(k, str, comp, sname, True, pw)
 					Else
 						pwkikoku.pwkioku(k, str, comp, sname, False, pw)
 					End If
@@ -311,6 +314,7 @@ Public Class pwkikoku
 				regkey1 = My.Computer.Registry.CurrentUser.CreateSubKey( _
 			"Software\" & comp & "\" & sname & "\memo\set")
 				regkey1.SetValue("AESOK", True)
+				regkey1.Close()
 				auth = True
 				opw = pw
 			End If
@@ -334,7 +338,7 @@ Public Class pwkikoku
 					str = pwkikoku.pwkiokure(k, comp, sname, False, pw, False)
 					If str = Nothing Then
 						str = pwkikoku.pwkiokure(k, comp, sname, True, pw, False)
-						pwkikoku.pwkioku(k, str, comp, sname, True, pw)
+						If str IsNot Nothing Then pwkikoku.pwkioku(k, str, comp, sname, True, pw)
 					Else
 						pwkikoku.pwkioku(k, str, comp, sname, False, pw)
 					End If

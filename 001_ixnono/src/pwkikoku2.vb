@@ -70,6 +70,7 @@ Public Class pwkikoku2
 			Exit Sub
 		Else
 			m_Enc = CBool(subkey.GetValue("EncDat", True))
+			subkey.Close()
 			If Not m_Enc Then auth = True
 		End If
 	End Sub
@@ -109,6 +110,7 @@ Public Class pwkikoku2
 			If auth Then
 				pw = opw
 			Else
+				key.Close()
 				Exit Function
 			End If
 		End If
@@ -157,10 +159,10 @@ Public Class pwkikoku2
 		Dim na As String() = key.GetValueNames()
 		Dim a As String() = Nothing
 
-		If key.ValueCount = 0 Then Exit Function '要素がなければ、保存されていない
+		If key.ValueCount = 0 Then key.Close() : Exit Function '要素がなければ、保存されていない
 
 		For i = 0 To key.ValueCount - 1
-			If na(i).Length < 3 Then i += 1 'keyではない
+			If na(i).Length < 3 Then Continue For 'keyではない
 
 			If na(i).Substring(na(i).Length - 3) = "key" AndAlso _
 				(Not noretmd5 Or (noretmd5 And Not CBool(key.GetValue(na(i).Substring(0, na(i).Length - 3) & "enc")))) Then
@@ -169,6 +171,7 @@ Public Class pwkikoku2
 				ended += 1
 			End If
 		Next
+		key.Close()
 		Return a
 
 	End Function
@@ -178,7 +181,7 @@ Public Class pwkikoku2
 		Dim subkey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\" & comp & "\" & sname & "\" & subkeyname) 'キーを開く
 
 		If pw = "useauth" Then
-			If Not auth Then Exit Sub
+			If Not auth Then subkey.Close() : Exit Sub
 			pw = opw
 		End If
 		Dim st As String
@@ -224,7 +227,7 @@ Public Class pwkikoku2
 					'すでにMD5なら、戻してみる
 					If st = Nothing Then
 						st = pwkiokure(s, True, opw)
-						pwkioku(s, st, True, pw)
+						If st IsNot Nothing Then pwkioku(s, st, True, pw)
 					Else
 						pwkioku(s, st, False, pw)
 					End If
@@ -275,13 +278,14 @@ Public Class pwkikoku2
 			If login Then
 				subkey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\" & comp & "\" & sname & "\" & subkeyname & "\set")
 				subkey.SetValue("AESOK", True)
+				subkey.Close()
 				auth = True
 				opw = pw
 			End If
 			Return True
 		Else
 			'もし、Encryptをつかわないと決めているのなら、AESに変換する必要はない(すでにされている)
-			If Not m_Enc Then Return True
+			If Not m_Enc Then subkey.Close() : Return True
 			Dim s As String = CStr(subkey.GetValue("mpass"))
 			subkey.Close()
 			'Strutureでmpassがnullならmd5の確認は必要ないため（既定値がmd5ではないため）
@@ -299,7 +303,7 @@ Public Class pwkikoku2
 						'すでにMD5なら、戻してみる
 						If st = Nothing Then
 							st = pwkiokure(s, True, pw, False)
-							pwkioku(s, st, True, pw)
+							If st IsNot Nothing Then pwkioku(s, st, True, pw)
 						Else
 							pwkioku(s, st, False, pw)
 						End If

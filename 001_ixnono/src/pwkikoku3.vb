@@ -72,6 +72,7 @@ Public Class pwkikoku3
 			Exit Sub
 		Else
 			m_Enc = CBool(subkey.GetValue("EncDat", True))
+			subkey.Close()
 			If Not m_Enc Then auth = True
 		End If
 	End Sub
@@ -116,6 +117,7 @@ Public Class pwkikoku3
 			If auth Then
 				pw = opw
 			Else
+				key.Close()
 				Exit Function
 			End If
 		End If
@@ -165,7 +167,7 @@ Public Class pwkikoku3
 		Dim a As String() = Nothing
 
 		For i = 0 To key.ValueCount - 1
-			If na(i).Length < 3 Then i += 1 'keyではない
+			If na(i).Length < 3 Then Continue For 'keyではない
 
 			If na(i).Substring(na(i).Length - 3) = "key" AndAlso _
 				(Not noretmd5 Or (noretmd5 And Not CBool(key.GetValue(na(i).Substring(0, na(i).Length - 3) & "enc")))) Then
@@ -174,6 +176,7 @@ Public Class pwkikoku3
 				ended += 1
 			End If
 		Next
+		key.Close()
 		Return a
 
 	End Function
@@ -183,7 +186,7 @@ Public Class pwkikoku3
 		Dim subkey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\" & comp & "\" & sname & "\" & subkeyname)
 
 		If pw = "useauth" Then
-			If Not auth Then Exit Sub
+			If Not auth Then subkey.Close() : Exit Sub
 			pw = opw
 		End If
 		Dim st As String
@@ -234,7 +237,7 @@ Public Class pwkikoku3
 					'すでにMD5なら、戻してみる
 					If st = Nothing Then
 						st = pwkiokure(s, True, opw)
-						pwkioku(s, st, True, pw)
+						If st IsNot Nothing Then pwkioku(s, st, True, pw)
 					Else
 						pwkioku(s, st, False, pw)
 					End If
@@ -304,6 +307,7 @@ Public Class pwkikoku3
 			If login Then
 				subkey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\" & comp & "\" & sname & "\" & subkeyname & "\set")
 				subkey.SetValue("AESOK", True)
+				subkey.Close()
 				auth = True
 				opw = pw
 			End If
@@ -328,7 +332,7 @@ Public Class pwkikoku3
 						'すでにMD5なら、戻してみる
 						If st = Nothing Then
 							st = pwkiokure(s, True, pw, False)
-							pwkioku(s, st, True, pw)
+							If st IsNot Nothing Then pwkioku(s, st, True, pw)
 						Else
 							pwkioku(s, st, False, pw)
 						End If

@@ -11,6 +11,7 @@ Public Class regtool
             Return noval
         End If
         res = ky.GetValue(name)
+        ky.Close()
         If res = Nothing Then
             Return noval
         End If
@@ -50,6 +51,7 @@ Public Class regtool
             Return noval
         End If
         res = ky.GetValue(name)
+        ky.Close()
         If res = Nothing Then
             Return noval
         End If

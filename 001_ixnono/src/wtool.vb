@@ -125,7 +125,7 @@ Public Class wtool
 
 		For i As Integer = 0 To regkey2.ValueCount - 1
 			If ky(i).Length < 3 Then
-				i += 1
+				Continue For
 			End If
 			If ky(i).Substring(ky(i).Length - 3) = "key" Then
 				If Not noretmd5 Or (noretmd5 And Not CBool(regkey2.GetValue(ky(i).Substring(0, ky(i).Length - 3) & "enc"))) Then
@@ -135,6 +135,7 @@ Public Class wtool
 				End If
 			End If
 		Next
+		regkey2.Close()
 		Return allkey
 	End Function
 	Public Shared Sub pwkioku(ByVal no As String, ByVal key As String, Optional ByVal comp As String = "commons", _
@@ -181,6 +182,7 @@ Public Class wtool
 		End If
 
 		no = CInt(regkey1.GetValue("Th", 0))
+		regkey1.Close()
 		Select Case no
 			Case 0
 				'Office2003 Style
@@ -365,7 +367,9 @@ Public Class wtool
 		dwWritten = FormatMessage(dwFlags, hLast, lCode, 0, szErrString, 256, Nothing)
 
 		If dwWritten = 0 Then
-			Return "FormatMessage Error : " & CStr(Err.LastDllError)
+			Dim msg As String = "FormatMessage Error : " & CStr(Err.LastDllError)
+			If hLast <> CType(0, IntPtr) Then FreeLibrary(hLast)
+			Return msg
 		End If
 		If hLast <> CType(0, IntPtr) Then
 			FreeLibrary(hLast)

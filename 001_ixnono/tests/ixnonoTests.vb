@@ -39,6 +39,11 @@ Public Class EncTests
         Assert.True(enc.VerifyDigitalSignatureb(h, s, pubk, "SHA256"))
         h(0) = h(0) Xor CByte(1)
         Assert.False(enc.VerifyDigitalSignatureb(h, s, pubk, "SHA256"))
+        ' ハッシュ名を省いた形は SHA1、数値の形はその数値のハッシュに署名する
+        Dim h1 As Byte() = System.Security.Cryptography.SHA1.Create().ComputeHash(New Byte() {1, 2, 3})
+        Assert.True(enc.VerifyDigitalSignatureb(h1, enc.CreateDigitalSignatureb(h1, prik), pubk))
+        Assert.True(enc.VerifyDigitalSignaturei(12345, enc.CreateDigitalSignaturei(12345, prik), pubk))
+        Assert.False(enc.VerifyDigitalSignaturei(12346, enc.CreateDigitalSignaturei(12345, prik), pubk))
     End Sub
 
     <Fact>
@@ -140,6 +145,8 @@ Public Class NumberTests
     Public Sub ExecComputesModularPower()
         Assert.Equal(CLng(445), RSA.exec(497, 13, 4))
         Assert.Equal(CLng(1), RSA.exec(7, 0, 3))
+        ' 法が 2^32 を超えても二乗があふれない
+        Assert.Equal(CLng(1), RSA.exec(4294967311, 2, 4294967310))
     End Sub
 
     <Fact>

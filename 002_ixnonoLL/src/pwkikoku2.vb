@@ -59,6 +59,7 @@ Public Class pwkikoku2
                 If auth Then
                     pw = opw
                 Else
+                    usekey.Close()
                     Return Nothing
                 End If
             End If
@@ -101,11 +102,12 @@ Public Class pwkikoku2
             ReName = usekey.GetValueNames
             Dim AllNames() As String = Nothing
             If usekey.ValueCount = 0 Then
+                usekey.Close()
                 Return Nothing
             Else
                 For A As Integer = 0 To usekey.ValueCount - 1
                     If ReName(A).Length < 3 Then
-                        A = A + 1
+                        Continue For
                     End If
                     If ReName(A).Substring(ReName(A).Length - 3) = "key" AndAlso (Not noretmd5 Or noretmd5 And Not CBool(usekey.GetValue(ReName(A).Substring(0, ReName(A).Length - 3) & "enc"))) Then
                         ReDim Preserve AllNames(i)
@@ -113,6 +115,7 @@ Public Class pwkikoku2
                         i = i + 1
                     End If
                 Next A
+                usekey.Close()
                 Return AllNames
             End If
         End If
@@ -129,6 +132,7 @@ Public Class pwkikoku2
             If auth Then
                 pw = opw
             Else
+                usekey.Close()
                 Exit Sub
             End If
         End If
@@ -167,7 +171,7 @@ Public Class pwkikoku2
                     keyk = pwkiokure(pwb, False, opw)
                     If keyk = Nothing Then
                         keyk = pwkiokure(pwb, True, opw)
-                        pwkioku(pwb, keyk, True, pw)
+                        If keyk IsNot Nothing Then pwkioku(pwb, keyk, True, pw)
                     Else
                         pwkioku(pwb, keyk, False, pw)
                     End If
@@ -216,6 +220,7 @@ Public Class pwkikoku2
             If login Then
                 usekey = Regkey.CreateSubKey("Software\" & comp & "\" & sname & "\" & subkeyname & "\" & "set")
                 usekey.SetValue("AESOK", True)
+                usekey.Close()
                 auth = True
                 opw = pw
             End If
@@ -237,7 +242,7 @@ Public Class pwkikoku2
                         keyk = pwkiokure(pwb, False, pw, False)
                         If keyk = Nothing Then
                             keyk = pwkiokure(pwb, True, pw, False)
-                            pwkioku(pwb, keyk, True, pw)
+                            If keyk IsNot Nothing Then pwkioku(pwb, keyk, True, pw)
                         Else
                             pwkioku(pwb, keyk, False, pw)
                         End If

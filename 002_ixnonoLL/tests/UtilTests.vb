@@ -25,7 +25,11 @@ Public Class UtilTests
             Assert.True(st.pwkiokuch("b"))
             Assert.False(st.pwkiokuch("b", True))
 
+            st.pwkioku("c", "別", False, "other")
             Assert.True(st.mpassset("new"))
+            ' 今のパスワードで読めない値は、変更で消えずにそのまま残る
+            Assert.Equal("別", st.pwkiokure("c", False, "other"))
+            st.pwkiokudel("c")
             st.mpoff()
             Assert.Null(st.pwkiokure("a"))
             Assert.False(st.mpassauth("pw"))
