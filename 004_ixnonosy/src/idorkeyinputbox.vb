@@ -100,7 +100,8 @@ Partial Public Class idorkeyinputbox
 				If beChatst.IndexOf _
 				(CChar(idkeytextbox.Text.Substring(i3, 1))) = -1 Then
 					idkeytextbox.Text = idkeytextbox.Text.Remove(i3, 1)
-					idkeytextbox.Select(posi, 0)
+					' A character removed before the caret leaves the caret where it was typed.
+					idkeytextbox.Select(Math.Min(i3, posi), 0)
 					If m_IsShowBallon Then
 						Me.TTip.Show(TTip.Tag, Me.idkeytextbox)
 

@@ -344,11 +344,13 @@ Partial Public Class regwid
             End Try
             chk1 = kaiset(True, "checkEnaA", num + 10, False, False)
             chk2 = kaiset("checkEnaA", num + 10, False, False)
-            If (chk1 <> num Or chk2 <> num) AndAlso Not nomsgbox Then
-                mb.sharedclass.TopMost = True
-                Dim msg As String = ResourceStrings.Failed
-                If m_SetupMsgFlg Then msg = ResourceStrings.GetText("Failed2")
-                mb.sharedclass.msgboxex(ResourceStrings.GetText("initSetupUnComplete"), msg, ResourceStrings.GetText("initSetup"), MessageBoxIcon.Error)
+            If chk1 <> num Or chk2 <> num Then
+                If Not nomsgbox Then
+                    mb.sharedclass.TopMost = True
+                    Dim msg As String = ResourceStrings.Failed
+                    If m_SetupMsgFlg Then msg = ResourceStrings.GetText("Failed2")
+                    mb.sharedclass.msgboxex(ResourceStrings.GetText("initSetupUnComplete"), msg, ResourceStrings.GetText("initSetup"), MessageBoxIcon.Error)
+                End If
                 Return False
             End If
         End If
@@ -407,7 +409,7 @@ Partial Public Class regwid
             use32bit = u32bit
             Dim rnd0 As New Random()
             ' Next(1000000, 10000000) returns 1000000 to 9999999.
-            number = rnd0.Next(1000000, 10000000)
+            nums = rnd0.Next(1000000, 10000000)
         End If
         ' Both sentinels still in place means no handoff data was found.
         If PrimaryProductKey = "FailedCoe" And PrimaryCorpCode = "FailedC" AndAlso Not NMBM Then

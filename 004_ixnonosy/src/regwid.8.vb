@@ -579,18 +579,21 @@ Partial Public Class regwid
     ''' <summary>
     ''' Reads HKEY_USERS read-only. In VB, comparing with Nothing also matches an empty string, so
     ''' an empty value returns noval just like a missing one. A missing key returns noval as well.
+    ''' NoValx is set whenever noval is returned.
     ''' </summary>
-    Public Shared Function strregreadu(ByVal path As String, ByVal name As String, ByVal noval As String, ByVal NoValx As Boolean) As String '自己サイクル用
+    Public Shared Function strregreadu(ByVal path As String, ByVal name As String, ByVal noval As String, ByRef NoValx As Boolean) As String '自己サイクル用
         Dim reg As Microsoft.Win32.RegistryKey
         reg = My.Computer.Registry.Users.OpenSubKey(path, False)
 
         If reg Is Nothing Then
+            NoValx = True
             Return noval
         End If
 
         Dim retstr As String
 
         retstr = reg.GetValue(name)
+        reg.Close()
 
         If retstr = Nothing Then
             NoValx = True
@@ -607,17 +610,19 @@ Partial Public Class regwid
     ''' <summary>
     ''' Same as strregreadu, but under HKEY_LOCAL_MACHINE.
     ''' </summary>
-    Public Shared Function strregreadmu(ByVal path As String, ByVal name As String, ByVal noval As String, ByVal NoValx As Boolean) As String '自己サイクル用
+    Public Shared Function strregreadmu(ByVal path As String, ByVal name As String, ByVal noval As String, ByRef NoValx As Boolean) As String '自己サイクル用
         Dim reg As Microsoft.Win32.RegistryKey
         reg = My.Computer.Registry.LocalMachine.OpenSubKey(path, False)
 
         If reg Is Nothing Then
+            NoValx = True
             Return noval
         End If
 
         Dim retstr As String
 
         retstr = reg.GetValue(name)
+        reg.Close()
         If retstr = Nothing Then
             NoValx = True
             Return noval

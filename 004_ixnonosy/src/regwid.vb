@@ -408,7 +408,7 @@ Partial Public Class regwid
     ''' </summary>
     Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal MSG As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     '   ウィンドウサイズ変更用のＷindows API
-    Declare Function SetWindowInteger Lib "user32.dll" Alias "SetWindowIntegerA" (ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewInteger As Integer) As Integer
+    Declare Function SetWindowInteger Lib "user32.dll" Alias "SetWindowLongA" (ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewInteger As Integer) As Integer
 
     ''' <summary>
     ''' The API writes into the caller's structure, so it is passed ByRef. SYSTEMTIME must match the

@@ -274,9 +274,10 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 43: values under the product's key (userD: the machine's), and the product list under
-    ''' regpath\softList that a suite's programs share. The list lives under HKLM, so the host sets
-    ''' mah. The key is given the ACLSeted marker that checkACLReg writes on Windows (not on Unix).
+    ''' Job 43: values under the product's key (userD: the machine's, else the default user's), and
+    ''' the product list under regpath\softList that a suite's programs share. The list lives under
+    ''' HKLM, so the host sets mah. The key is given the ACLSeted marker that checkACLReg writes on
+    ''' Windows (not on Unix).
     ''' </summary>
     <Xunit.Fact>
     Public Sub RegistryAndProductListHelpers()
@@ -294,6 +295,12 @@ Public Class HostTests
             rw.DeleteRegistryValue(path, "m", True)
             Xunit.Assert.Equal(New String() {"b"}, rw.ListRegistryValues(path))
             Xunit.Assert.Equal("none", rw.ReadRegistryString(path, "m", "none", True, True))
+            ' With no machine value (or no machine key), userD falls back to the default user's.
+            For Each p As String In {path, path & "\none"}
+                regwid.strregsetu(".DEFAULT\" & p, "m", "4")
+                Xunit.Assert.Equal("4", rw.ReadRegistryString(p, "m", "none", True, True))
+            Next
+            Microsoft.Win32.Registry.Users.DeleteSubKeyTree(".DEFAULT\" & path, False)
 
             Using s As regwid = FreshProgram(h, True)
                 Dim list As String = s.regpathNow & "\softList"
