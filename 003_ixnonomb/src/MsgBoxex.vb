@@ -153,6 +153,7 @@ Public Class MsgBoxex
                     sc_X = g.DpiX / 96
                     sc_Y = g.DpiY / 96
                     Dim b As New System.Drawing.Bitmap(CType(32 * sc_X, Integer), CType(32 * sc_Y, Integer))
+                    g.Dispose()
                     g = System.Drawing.Graphics.FromImage(b)
                     g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                     g.DrawImage(iconx, 0, 0, b.Width, b.Height)
@@ -160,6 +161,7 @@ Public Class MsgBoxex
                 Else
                     img = iconx
                 End If
+                g.Dispose()
             Else
                 img = iconx
             End If

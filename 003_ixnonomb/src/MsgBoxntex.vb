@@ -119,6 +119,7 @@ Partial Public Class MsgBoxntex
                     img2x = g.DpiX / 96
                     img2y = g.DpiY / 96
                     Img = New Bitmap(CInt(32 * img2x), CInt(32 * img2y))
+                    g.Dispose()
                     g = Graphics.FromImage(Img)
                     g.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g.DrawImage(iconx, 0, 0, Img.Width, Img.Height)
@@ -126,6 +127,7 @@ Partial Public Class MsgBoxntex
                 Else
                     Img = CType(iconx, Bitmap)
                 End If
+                g.Dispose()
             Else
                 Img = CType(iconx, Bitmap)
             End If

@@ -171,6 +171,8 @@ Public Class ProgressDialog
         ' Blocks until the form's first Activated event. After Show returns, the form and its
         ' handle exist, so the setters can Invoke.
         startEvent.WaitOne()
+        ' form_Activated has set it and removed itself, so nothing waits on it again.
+        startEvent.Close()
     End Sub
 
     ''' <summary>
@@ -220,7 +222,8 @@ Public Class ProgressDialog
     ''' </summary>
     ''' <remarks></remarks>
     Sub Dispose() Implements IDisposable.Dispose
-        ' Show must come first. Before it, form is Nothing and this line throws.
+        ' Before Show there is no form, and after Close, Run disposes the form itself.
+        If form Is Nothing OrElse m_closing Then Exit Sub
         form.Invoke(New MethodInvoker(AddressOf form.Dispose))
     End Sub
 

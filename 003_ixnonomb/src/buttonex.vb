@@ -151,7 +151,8 @@ Public Class buttonex
         MyBase.WndProc(m)
         If m.Msg = WM_NOTIFY Or m.Msg = WM_NOTIFY_REFLECT Then
             Dim nm As IntPtr = m.LParam
-            Dim code As Integer = Marshal.ReadInt32(nm, IntPtr.Size + OffsetCode)
+            ' NMHDR's code follows hwndFrom and idFrom, both pointer-sized.
+            Dim code As Integer = Marshal.ReadInt32(nm, IntPtr.Size * 2)
 
             ' BCN_DROPDOWN is sent when the arrow part of a split button is clicked.
             If code = BCN_DROPDOWN Then
@@ -176,8 +177,15 @@ Public Class buttonex
 
     Public Sub CMSHandle(ByVal sender As Object, ByVal e As System.EventArgs)
         RemoveHandler ContextMenuStrip.Opened, AddressOf CMSHandle
+        AddHandler ContextMenuStrip.Closed, AddressOf CMSClosed
         ' Aw runs through Invoke on the menu strip, which marks the arrow part as pushed.
         DirectCast(sender, Control).Invoke(AwDx)
+    End Sub
+
+    Private Sub CMSClosed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs)
+        ' The arrow part is released when the menu closes.
+        RemoveHandler ContextMenuStrip.Closed, AddressOf CMSClosed
+        sharedclass.SetDropDownState(Me, False)
     End Sub
 
     Delegate Function AwD() As Integer

@@ -312,7 +312,7 @@ skip:
 
     End Sub
     Public Sub IdkeytextboxKeyUp(sender As Object, e As KeyEventArgs)
-        If e.KeyCode = Keys.Back Then
+        If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
             fhj = False
         End If
     End Sub

@@ -9,6 +9,7 @@ Public Class ListViewEx
     Public Const WM_CREATE As Integer = &H1
     Private Const LVS_EX_AUTOCHECKSELECT As Integer = &H8000000
     Private Const LVM_GETHEADER As Integer = &H1000 + 31
+    Private Const LVM_SETEXTENDEDLISTVIEWSTYLE As Integer = &H1000 + 54
     Private Const HDS_CHECKBOXES As Integer = &H400
 
     Private m_UseVistaStyle As Boolean
@@ -27,6 +28,8 @@ Public Class ListViewEx
                 ByVal dwNewInteger As Integer) As Integer
     
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
+        ' The base list view handles every message first; after its WM_CREATE the header exists.
+        MyBase.WndProc(m)
         Select Case m.Msg
             Case WM_CREATE
                 ' Major version 6 and above on Windows NT means Windows Vista or later; older systems
@@ -44,12 +47,11 @@ Public Class ListViewEx
                     dword=GetWindowInteger(headerH, -16)
                     dword = dword Or HDS_CHECKBOXES
                     SetWindowInteger(headerH, -16, dword)
+                    ' A list-view extended style, set by message rather than in the window's ExStyle.
+                    sharedclass.SendMessage(Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, LVS_EX_AUTOCHECKSELECT, LVS_EX_AUTOCHECKSELECT)
                 End If
             Case Else
         End Select
-        ' Every message, including WM_CREATE, still reaches the base list view after these
-        ' changes.
-        MyBase.WndProc(m)
 
     End Sub
 
@@ -57,11 +59,6 @@ Public Class ListViewEx
                             As System.Windows.Forms.CreateParams
         Get
             Dim cp As CreateParams = MyBase.CreateParams
-
-            If (m_useAllCheckBox And Environment.OSVersion.Version.Major >= 6) Then
-                cp.ExStyle = cp.ExStyle Or LVS_EX_AUTOCHECKSELECT
-            End If
-
 
             Return cp
         End Get
@@ -93,7 +90,7 @@ Public Class ListViewEx
         End Get
         Set(ByVal Value As Boolean)
             m_useAllCheckBox = Value
-            ' Rebuilding reruns CreateParams and WM_CREATE, where this flag is read.
+            ' Rebuilding reruns WM_CREATE, where this flag is read.
             RecreateHandle()
         End Set
     End Property

@@ -60,14 +60,18 @@ Public Class msgbox
         m_buttonssetonlyleftacc = sharedclass.Buttonssetonlyleftacc
     End Sub
     Public Function showdialog() As DialogResult
-        Return dialogp().ShowDialog()
+        Using dlg As Form = dialogp()
+            Return dlg.ShowDialog()
+        End Using
     End Function
     ''' <summary>
     ''' The owner is passed straight to Form.ShowDialog. The returned value is the result of the
     ''' freshly built form.
     ''' </summary>
     Public Function showdialog(ByVal owner As IWin32Window) As DialogResult
-        Return dialogp().ShowDialog(owner)
+        Using dlg As Form = dialogp()
+            Return dlg.ShowDialog(owner)
+        End Using
     End Function
     ''' <summary>
     ''' A new form is built on every call from the current field values. Changing a property after

@@ -20,7 +20,7 @@ Public Class sharedclass
     Public Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As Int32, ByVal MSG As Int32, ByVal wParam As Int32, ByVal lParam As Int32) As Int32
     Public Declare Auto Function SendMessageS Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As Integer, ByVal MSG As Integer, ByVal wParam As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal lParam As String) As Integer
     Public Declare Auto Function SendMessageS Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As Integer, ByVal MSG As Integer, ByRef wParam As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal lParam As System.Text.StringBuilder) As Integer
-    Public Declare Auto Function SendMessageS Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As Integer, ByVal MSG As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal wParam As System.Text.StringBuilder, ByRef lParam As Integer) As Integer
+    Public Declare Auto Function SendMessageS Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As Integer, ByVal MSG As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal wParam As System.Text.StringBuilder, ByVal lParam As Integer) As Integer
     Public Declare Function CoCreateInstance Lib "OLE32.DLL" (ByRef rclsid As Guid, <MarshalAs(UnmanagedType.IUnknown)> ByVal pUnkOuter As Object, ByVal dwClsContext As Integer, ByRef riid As Guid, <MarshalAs(UnmanagedType.IUnknown)> ByRef ppv As Object) As Integer
     Private Shared m_Buttonssetonlyleftacc As Boolean = True
     Private Shared m_TopMost As Boolean = False
@@ -1438,12 +1438,14 @@ Public Class sharedclass
         Dim _instance As ITaskbarList3
         Dim clsid_taskbarlist As New Guid("56FDF344-FD6D-11D0-958A-006097C9A090")
         _instance = CType(System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(clsid_taskbarlist)), ITaskbarList3)
+        _instance.HrInit()
         _instance.SetProgressState(Form.Handle, state)
     End Sub
     Private Shared Sub SetTaskProgressValuex(ByVal Form As Form, ByVal current As UInt64, ByVal max As UInt64)
         Dim _instance As ITaskbarList3
         Dim clsid_taskbarlist As New Guid("56FDF344-FD6D-11D0-958A-006097C9A090")
         _instance = CType(System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(clsid_taskbarlist)), ITaskbarList3)
+        _instance.HrInit()
         _instance.SetProgressValue(Form.Handle, current, max)
     End Sub
 

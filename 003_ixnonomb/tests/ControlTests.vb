@@ -26,4 +26,37 @@ Public Class ControlTests
             Assert.True(bx.Visible And pb.Visible)
         End Using
     End Sub
+
+    ''' <summary>Hands the control a message as Windows would.</summary>
+    Private Class ArrowButton
+        Inherits buttonex
+        Public Sub Send(ByVal msg As Integer, ByVal lParam As IntPtr)
+            WndProc(Message.Create(Handle, msg, IntPtr.Zero, lParam))
+        End Sub
+    End Class
+
+    Private Structure NMHDR
+        Dim hwndFrom As IntPtr
+        Dim idFrom As UIntPtr
+        Dim code As Integer
+    End Structure
+
+    <Fact>
+    Public Sub SplitButtonArrowRaisesDropdownButtonClick()
+        Using f As New Form, bx As New ArrowButton
+            f.Controls.Add(bx)
+            f.Show()
+            Dim clicks As Integer = 0
+            AddHandler bx.DropdownButtonClick, Sub(s, e) clicks += 1
+            ' The reflected notification of a click on the arrow (BCN_DROPDOWN).
+            Dim nm As IntPtr = Runtime.InteropServices.Marshal.AllocHGlobal(Runtime.InteropServices.Marshal.SizeOf(GetType(NMHDR)))
+            Try
+                Runtime.InteropServices.Marshal.StructureToPtr(New NMHDR With {.hwndFrom = bx.Handle, .code = -1248}, nm, False)
+                bx.Send(&H204E, nm)
+            Finally
+                Runtime.InteropServices.Marshal.FreeHGlobal(nm)
+            End Try
+            Assert.Equal(1, clicks)
+        End Using
+    End Sub
 End Class

@@ -27,8 +27,9 @@ Public Class ProgressDialogTests
             Threading.Thread.Sleep(50)
         End While
         Assert.True(f.IsDisposed)
-        ' A second Close does nothing.
+        ' A second Close does nothing, nor does Dispose after Close.
         pd.Close()
+        pd.Dispose()
         Assert.False(pd.Canceled)
     End Sub
 
