@@ -508,7 +508,7 @@ Public Class enc
             '新しい配列に収まらないときは、XORをとっていく
             j = 0
             For i = 0 To bytes.Length - 1
-                newBytes(j) = CByte(newBytes(j) Xor bytes(i))
+                newBytes(j) = newBytes(j) Xor bytes(i)
                 j += 1
                 If j >= newBytes.Length Then
                     j = 0

@@ -30,7 +30,7 @@ Public Class uninstalltools
 		
 		
 		'配列の要素数を拡張
-		ReDim Preserve keyList(CInt(keyNmsCU.Length + keyNmsCU_Mac.Length - 1))
+		ReDim Preserve keyList(keyNmsCU.Length + keyNmsCU_Mac.Length - 1)
 		
 		'コピー
 		For Each s As String In keyNmsCU
