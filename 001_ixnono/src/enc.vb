@@ -386,8 +386,7 @@ Public Class enc
         '復号化する
         Dim dec As Byte() = rsa.Decrypt(byteCrypto, False)
         '復号化されたバイト型配列を文字列に変換する
-        Dim result As String = System.Text.Encoding.UTF8.GetString(dec)
-        Return result
+        Return System.Text.Encoding.UTF8.GetString(dec)
     End Function
 
     ''' <summary>
@@ -677,8 +676,7 @@ Public Class enc
 
         Dim dst() As Byte = md5.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA1Hash(ByVal s As String) As String
@@ -688,8 +686,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA1.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA256Hash(ByVal s As String) As String
@@ -699,8 +696,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA256.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA384Hash(ByVal s As String) As String
@@ -710,8 +706,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA384.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA512Hash(ByVal s As String) As String
@@ -721,8 +716,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA512.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
     Public Shared Function GetMD5Hashf(ByVal s As String) As String
         Dim md5 As New System.Security.Cryptography.MD5CryptoServiceProvider
@@ -731,8 +725,7 @@ Public Class enc
 
         Dim dst() As Byte = md5.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA1Hashf(ByVal s As String) As String
@@ -742,8 +735,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA1.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA256Hashf(ByVal s As String) As String
@@ -753,8 +745,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA256.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA384Hashf(ByVal s As String) As String
@@ -764,8 +755,7 @@ Public Class enc
 
         Dim dst() As Byte = SHA384.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
 
     Public Shared Function GetSHA512Hashf(ByVal s As String) As String
@@ -775,16 +765,14 @@ Public Class enc
 
         Dim dst() As Byte = SHA512.ComputeHash(scr)
 
-        Dim rtn As String = BitConverter.ToString(dst).ToLower().Replace("-", "")
-        Return rtn
+        Return BitConverter.ToString(dst).ToLower().Replace("-", "")
     End Function
     Public Shared Function GetSHA512Hashfb(ByVal s As String) As Byte()
         Dim SHA512 As New System.Security.Cryptography.SHA512Managed
 
         Dim scr() As Byte = My.Computer.FileSystem.ReadAllBytes(s)
 
-        Dim dst() As Byte = SHA512.ComputeHash(scr)
-        Return dst
+        Return SHA512.ComputeHash(scr)
     End Function
     Public Shared Function kaizanC(ByVal file As String, ByVal pubk As String) As Boolean
         Try

@@ -357,9 +357,7 @@ Public Class pwkikoku
 	''' ログアウトする
 	''' </summary>
 	Public Shared Sub mpoff()
-		Dim pw As String
 		auth = False
-		pw = enc.GetMD5Hash("")
-		opw = pw
+		opw = enc.GetMD5Hash("")
 	End Sub
 End Class

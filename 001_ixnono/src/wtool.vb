@@ -353,7 +353,6 @@ Public Class wtool
 	Public Shared Function GetErrMsg(ByVal lCode As Integer) As String
 		Dim szErrString As New System.Text.StringBuilder(256)
 		Dim hLast As IntPtr = IntPtr.Zero
-		Dim hos As IntPtr = CType(0, IntPtr)
 		Dim dwFlags As Integer = FORMAT_MESSAGE_FROM_SYSTEM
 		Dim dwWritten As Integer
 
