@@ -240,7 +240,7 @@ Public Class pwkikoku
 	Public Shared Function mpassauth(ByVal pw As String, Optional ByVal comp As String = "commons", _
 		Optional ByVal sname As String = "common") As Boolean
 		Dim mpass As String
-		Dim bl As Boolean
+		Dim aesok As Boolean
 		Dim NewPw As Boolean
 		Dim regkey1 As RegistryKey
 		Dim sha1 As String
@@ -258,12 +258,12 @@ Public Class pwkikoku
 			Return True
 		End If
 
-		bl = CBool(regkey1.GetValue("AESOK", False))
+		aesok = CBool(regkey1.GetValue("AESOK", False))
 		NewPw = CBool(regkey1.GetValue("NewPassword", False))
 		mpass = CType(regkey1.GetValue("mpass"), String)
 		regkey1.Close()
 		'変換されていない場合　MD5をAESライクへ変換
-		If Not bl Then
+		If Not aesok Then
 			Return henkan(pw, True, comp, sname)
 		End If
 		'AESモード
