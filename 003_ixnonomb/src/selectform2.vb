@@ -8,7 +8,7 @@ Public Class selectform2
 	Private b2v As Boolean = True
 	Private b3v As Boolean = True
 	Private gom As Boolean = False
-	Private a, b, c, d, e As Boolean
+	Private panelRemoved, btn3Removed, btn2Removed, btn1Removed, hideCancel As Boolean
 	Private oldw As Integer
 	Private oldh As Integer
 	Private changed As Boolean=False
@@ -18,7 +18,7 @@ Public Class selectform2
 			Dim Params As CreateParams = MyBase.CreateParams
 			' CreateParams can be read before panel1 exists. With the cancel button hidden,
 			' CS_NOCLOSE greys the close box, so the dialog can only end through a choice button.
-			If (Not panel1 Is Nothing) AndAlso (e) Then
+			If (Not panel1 Is Nothing) AndAlso (hideCancel) Then
 				Params.ClassStyle = Params.ClassStyle Or 512 'CS_NOCLOSE
 			End If
 			Return Params
@@ -78,7 +78,7 @@ Public Class selectform2
 			panel1.Visible = value
 			' Read by CreateParams when the window handle is created and by sizechange on Load, so
 			' set this before go.
-			e=Not value
+			hideCancel=Not value
 		End Set
 	End Property
 	Public Property cancelText() As String
@@ -256,20 +256,20 @@ Public Class selectform2
 	''' </summary>
 	Private Sub atoshimatu()
 		gom=False
-			If a = True Then
+			If panelRemoved = True Then
 				Me.Height += panel1.Height
-				a = False
+				panelRemoved = False
 			End If
-			If b = True Then
-				b = False
+			If btn3Removed = True Then
+				btn3Removed = False
 				Me.Height += Me.buttonwithNote3.Height + Me.buttonwithNote3.Margin.Bottom
 			End If
-			If c = True Then
-				c = False
+			If btn2Removed = True Then
+				btn2Removed = False
 				Me.Height += Me.buttonwithNote2.Height + Me.buttonwithNote2.Margin.Bottom
 			End If
-			If d = True Then
-				d = False
+			If btn1Removed = True Then
+				btn1Removed = False
 				Me.Height += Me.buttonwithNote1.Height + Me.buttonwithNote1.Margin.Bottom
 			End If
 			Me.Size=New Size(oldw, oldh)
@@ -287,20 +287,20 @@ Public Class selectform2
 		changed=True
 		oldw=Me.Size.Width
 		oldh=Me.Size.Height
-		If e=True Then
+		If hideCancel=True Then
 			Me.Height -= panel1.Height
-			a = True
+			panelRemoved = True
 		End If
 		' Height is reclaimed only for trailing hidden buttons. Button 2 counts only if 3 is
 		' hidden, and button 1 only if 2 and 3 are too, so a hidden middle button leaves its gap.
 		If b3v = False Then
 			Me.Height -= Me.buttonwithNote3.Height + Me.buttonwithNote3.Margin.Bottom
-			b = True
+			btn3Removed = True
 			If b2v = False Then
 				Me.Height -= Me.buttonwithNote2.Height + Me.buttonwithNote2.Margin.Bottom
-				c = True
+				btn2Removed = True
 				If b1v = False Then
-					d = True
+					btn1Removed = True
 					Me.Height -= Me.buttonwithNote1.Height + Me.buttonwithNote1.Margin.Bottom
 				End If
 			End If
