@@ -138,8 +138,7 @@ Public Class MsgBoxex
                     noicon = True
                 Case Else
                     Dim ex As New System.NotSupportedException()
-                    Dim argex As New ArgumentException("その項目はサポートされていません", ex)
-                    Throw argex
+                    Throw New ArgumentException("その項目はサポートされていません", ex)
             End Select
             Dim img As Image
             If noicon = False Then
@@ -542,8 +541,7 @@ Public Class MsgBoxex
         panel1.Height = pn1h
         ' A dialog with no enabled button is rejected here with NoSetButtonException.
         If btncnt = 0 Then
-            Dim ex As New NoSetButtonException
-            Throw ex
+            Throw New NoSetButtonException
         End If
         Me.SetDesktopLocation(Me.Location.X - ((Me.Size.Width - sc_X) / 2), Me.Location.Y - ((Me.Size.Height - sc_Y) / 2))
 

@@ -104,9 +104,7 @@ Partial Public Class MsgBoxntex
                     noicon = True
                 Case Else
                     Dim ex As New NotSupportedException()
-                    Dim x As ArgumentException
-                    x = New ArgumentException(("その項目はサポートされていません"), ex)
-                    Throw x
+                    Throw New ArgumentException("その項目はサポートされていません", ex)
             End Select
             If noicon = False Then
 
@@ -456,8 +454,7 @@ Partial Public Class MsgBoxntex
         ' This check runs after resizing, so at least one result must be assigned (through Buttons
         ' or BtnNd) before the dialog is shown.
         If btncnt = 0 Then
-            Dim ex As New NoSetButtonException
-            Throw ex
+            Throw New NoSetButtonException
         End If
         ' Re-centres on the old position by moving half the growth. "/" yields a Double that
         ' rounds half to even, so a growth of 101 pixels moves the form 50.

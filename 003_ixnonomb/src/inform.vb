@@ -41,9 +41,7 @@ Partial Public Class inform
         Me.Text = title
         Me.label1.Text = text
         Me.ShowDialog()
-        Dim a As String = aaa
-        a = aaa
-        Return a
+        Return aaa
     End Function
     Public Function inbox(ByVal title As String, ByVal text As String, ByVal aa As String, ByVal usepw As Boolean, ByVal cuebarn As String) As String
         aaa = aa
@@ -56,9 +54,7 @@ Partial Public Class inform
         If Me.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
             ixnono.mb.sharedclass.m_Canceled = True
         End If
-        Dim a As String = aaa
-        a = aaa
-        Return a
+        Return aaa
     End Function
     Public Sub Form1FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
 

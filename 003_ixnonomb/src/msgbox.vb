@@ -94,7 +94,6 @@ Public Class msgbox
                 ' last one set ends up in Btn1d. Example: Yes, No, Cancel becomes Cancel, No, Yes,
                 ' and None, Yes, No becomes No, Yes, None.
                 If m_kyouseireghtaccpt = True And m_buttonssetonlyleftacc = True Then
-                    Dim KBTwk As Integer = 0
                     MsgBoxntex.Btn1d = DialogResult.None
                     MsgBoxntex.Btn2d = DialogResult.None
                     MsgBoxntex.Btn3d = DialogResult.None
@@ -157,7 +156,6 @@ Public Class msgbox
                 ' Same packing and reversal as for MsgBoxntex. Example: OK, Cancel, None becomes
                 ' Cancel, OK, None.
                 If m_kyouseireghtaccpt = True And m_buttonssetonlyleftacc = True Then
-                    Dim KBTwk As Integer = 0
                     MsgBoxex.Btn1d = DialogResult.None
                     MsgBoxex.Btn2d = DialogResult.None
                     MsgBoxex.Btn3d = DialogResult.None

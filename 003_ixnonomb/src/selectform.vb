@@ -249,10 +249,9 @@ Partial Public Class selectform
         ' gom tells FormClosed not to restore the layout, since go does that itself after
         ' ShowDialog returns.
         gom = True
-        Dim q As DialogResult = ShowDialog()
         ' Cancel comes from button11, Escape through CancelButton, or the close box; the three
         ' choice buttons close with OK and leave 1 to 3 in rg.
-        If q = System.Windows.Forms.DialogResult.Cancel Then
+        If ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
             atoshimatu()
             Return -1
         Else
@@ -290,8 +289,7 @@ Partial Public Class selectform
 
     Public Function go(ByVal owner As IWin32Window) As Integer
         gom = True
-        Dim q As DialogResult = ShowDialog(owner)
-        If q = System.Windows.Forms.DialogResult.Cancel Then
+        If ShowDialog(owner) = System.Windows.Forms.DialogResult.Cancel Then
             atoshimatu()
             Return -1
 
