@@ -5,7 +5,7 @@ Public Class MsgBoxex
     Private m_l2max As System.Drawing.Size
     Private m_defBtnUs As Boolean
     Private iconx As Image
-    Private an As Integer
+    Private outerHeight As Integer
     Private m_icons As System.Windows.Forms.MessageBoxIcon
     Friend noicon As Boolean = True
     <DllImport("user32.dll", EntryPoint:="SendMessageA", ExactSpelling:=True, CharSet:=System.Runtime.InteropServices.CharSet.Ansi, SetLastError:=True)> Public Shared Function SendMessage(ByVal hWnd As Integer, ByVal MSG As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
@@ -22,7 +22,7 @@ Public Class MsgBoxex
     Private OnecloseAllow As Boolean = True
     Private usedCancelCloseAllow As Boolean = True
     Private allcloseAllow As Boolean = False
-    Private mgm As String
+    Private m_message As String
     Private m_sound As System.Media.SystemSound = Media.SystemSounds.Beep
     Private m_DefaultButton As MessageBoxDefaultButton
     Private Const BCM_SETSHIELD As Integer = &H1600 + &HC
@@ -42,7 +42,7 @@ Public Class MsgBoxex
         MyBase.New()
         Me.InitializeComponent()
         Dim fo As Font
-        Dim bn As Integer
+        Dim buttonsHeight As Integer
         Dim g As Drawing.Graphics
         Dim sc_w As Integer
         Dim sc_h As Integer
@@ -56,13 +56,13 @@ Public Class MsgBoxex
         fo = New Font(Me.Font.FontFamily, CType(Me.Font.Size * 2.4, Single), GraphicsUnit.Point) ' 大きいフォントを作成
         label1.Font = fo
         Me.PerformAutoScale()
-        ' an is the form height outside panel1, meaning the title bar and the button strip. The
-        ' larger of two measures is kept so the buttons never overlap the panel when Load resizes
-        ' the form.
-        an = Me.Size.Height - panel1.Size.Height
-        bn = Me.Size.Height - btn1.Location.Y + btn1.Margin.Top + panel1.Margin.Bottom
-        If bn > an Then
-            an = bn
+        ' outerHeight is the form height outside panel1, meaning the title bar and the button
+        ' strip. The larger of two measures is kept so the buttons never overlap the panel when
+        ' Load resizes the form.
+        outerHeight = Me.Size.Height - panel1.Size.Height
+        buttonsHeight = Me.Size.Height - btn1.Location.Y + btn1.Margin.Top + panel1.Margin.Bottom
+        If buttonsHeight > outerHeight Then
+            outerHeight = buttonsHeight
         End If
         panel1.MaximumSize = My.Computer.Screen.Bounds.Size
         ' The message width limit is 580 scaled by the auto-scale factor and DPI. At 96 DPI with
@@ -379,12 +379,12 @@ Public Class MsgBoxex
     End Property
     Public Property message() As String
         Get
-            Return mgm
+            Return m_message
         End Get
         Set(ByVal value As String)
-            mgm = value
-            ' label2 gets a trailing line break and space, which adds a line of height. mgm keeps
-            ' the text as given, and that is what Ctrl+C copies.
+            m_message = value
+            ' label2 gets a trailing line break and space, which adds a line of height. m_message
+            ' keeps the text as given, and that is what Ctrl+C copies.
             label2.Text = value + vbCrLf + " "
         End Set
     End Property
@@ -410,16 +410,16 @@ Public Class MsgBoxex
             If btn1.Visible Then
                 bt &= If(btn1.Text.IndexOf("&") >= 0, btn1.Text.Remove(btn1.Text.IndexOf("&"), 1), btn1.Text) + "   "
             End If
-            Dim x = "---------------------------"
-            x &= vbCrLf & Me.Text & vbCrLf & "---------------------------"
-            x &= vbCrLf & Me.label1.Text & vbCrLf & Me.mgm
-            x &= vbCrLf & "---------------------------"
-            x &= vbCrLf & bt
-            x &= vbCrLf & "---------------------------"
+            Dim cliptext = "---------------------------"
+            cliptext &= vbCrLf & Me.Text & vbCrLf & "---------------------------"
+            cliptext &= vbCrLf & Me.label1.Text & vbCrLf & Me.m_message
+            cliptext &= vbCrLf & "---------------------------"
+            cliptext &= vbCrLf & bt
+            cliptext &= vbCrLf & "---------------------------"
             ' Clipboard.SetText raises ExternalException when the clipboard cannot be opened. That
             ' case is reported with a second box instead of being thrown.
             Try
-                My.Computer.Clipboard.SetText(x)
+                My.Computer.Clipboard.SetText(cliptext)
             Catch ex As ExternalException
                 sharedclass.msgboxex("Error", "Copy error. Please try again.", "Error", MessageBoxIcon.Error)
             End Try
@@ -504,26 +504,26 @@ Public Class MsgBoxex
             l2max = New System.Drawing.Size(l2max.Width - pictureBox1.Left, l2max.Height)
         End If
 
-        Dim sizexxx As Size
+        Dim measuredSize As Size
 
-        sizexxx = label2.Size
+        measuredSize = label2.Size
         ' AutoSize is turned off after measuring, so the wrapped height is kept and the width is
         ' fixed. The width is clamped to the limit, or to the heading width when that is larger.
         label2.AutoSize = False
 
-        If l2max.Width < sizexxx.Width Then
+        If l2max.Width < measuredSize.Width Then
             If label1.Width > l2max.Width Then
                 label2.Size = New System.Drawing.Size(label1.Size.Width, label2.Size.Height)
             Else
                 label2.Size = New System.Drawing.Size(l2max.Width, label2.Size.Height)
             End If
         Else
-            label2.Size = sizexxx
+            label2.Size = measuredSize
         End If
         sc_X = Me.Size().Width
         sc_Y = Me.Size().Height
         ' Setting the size to zero lets the form shrink to its minimum before it is sized to the
-        ' panel plus an.
+        ' panel plus outerHeight.
         Me.Size = New System.Drawing.Size(0, 0)
 
         Dim pn1h As Integer
@@ -537,7 +537,7 @@ Public Class MsgBoxex
         End If
 
 
-        Me.Size = New System.Drawing.Size(panel1.Size.Width, panel1.Size.Height + an)
+        Me.Size = New System.Drawing.Size(panel1.Size.Width, panel1.Size.Height + outerHeight)
         panel1.Height = pn1h
         ' A dialog with no enabled button is rejected here with NoSetButtonException.
         If btncnt = 0 Then

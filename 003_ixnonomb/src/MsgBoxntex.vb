@@ -26,7 +26,7 @@ Partial Public Class MsgBoxntex
         InitializeComponent()
         Dim openddx As Integer
         Dim openddy As Integer
-        Dim sh As Integer
+        Dim buttonsHeight As Integer
         Dim fo As Font
         Dim scaled As Graphics
 
@@ -41,13 +41,13 @@ Partial Public Class MsgBoxntex
         fo = New Font(Font.FontFamily, 15.75, GraphicsUnit.Point)
 
         Me.PerformAutoScale()
-        ' an is the height outside panel1. sh is the height from the top of btn1 to the bottom of
-        ' the form plus the margins. Taking the larger one keeps the buttons inside the form after
-        ' Load resizes it.
-        an = Me.Size.Height - panel1.Size.Height
-        sh = (Me.Size.Height - btn1.Location.Y) + (btn1.Margin.Top + panel1.Margin.Bottom)
-        If sh > an Then
-            an = sh
+        ' outerHeight is the height outside panel1. buttonsHeight is the height from the top of
+        ' btn1 to the bottom of the form plus the margins. Taking the larger one keeps the buttons
+        ' inside the form after Load resizes it.
+        outerHeight = Me.Size.Height - panel1.Size.Height
+        buttonsHeight = (Me.Size.Height - btn1.Location.Y) + (btn1.Margin.Top + panel1.Margin.Bottom)
+        If buttonsHeight > outerHeight Then
+            outerHeight = buttonsHeight
         End If
 
         panel1.MaximumSize = My.Computer.Screen.Bounds.Size
@@ -63,7 +63,7 @@ Partial Public Class MsgBoxntex
     ''' <summary>
     ''' Height reserved below panel1 for the buttons. It is set in the constructor and used in Load.
     ''' </summary>
-    Dim an As Integer
+    Dim outerHeight As Integer
 
     Dim m_icons As MessageBoxIcon
     Dim iconx As Image
@@ -326,14 +326,14 @@ Partial Public Class MsgBoxntex
             Me.Text = value
         End Set
     End Property
-    Dim mgm As String
+    Dim m_message As String
     Public Property message() As String
         Get
-            Return mgm
+            Return m_message
 
         End Get
         Set(ByVal value As String)
-            mgm = value
+            m_message = value
             ' The label gets a trailing line break and space for spacing. The getter and Ctrl+C
             ' use the text as given.
             label2.Text = value & vbCrLf & " "
@@ -355,14 +355,14 @@ Partial Public Class MsgBoxntex
             If btn3.Visible Then copytext = copytext + Replace(btn3.Text, "&", "", 1, 1) + "   "
             If btn2.Visible Then copytext = copytext + Replace(btn2.Text, "&", "", 1, 1) + "   "
             If btn1.Visible Then copytext = copytext + Replace(btn1.Text, "&", "", 1, 1) + "   "
-            Dim sasyd As String = "---------------------------"
-            sasyd = sasyd + vbCrLf + Me.Text + vbCrLf + "---------------------------"
-            sasyd = sasyd + vbCrLf + mgm
-            sasyd = sasyd + vbCrLf & "---------------------------"
-            sasyd = sasyd + vbCrLf + copytext
-            sasyd = sasyd + vbCrLf & "---------------------------"
+            Dim cliptext As String = "---------------------------"
+            cliptext = cliptext + vbCrLf + Me.Text + vbCrLf + "---------------------------"
+            cliptext = cliptext + vbCrLf + m_message
+            cliptext = cliptext + vbCrLf & "---------------------------"
+            cliptext = cliptext + vbCrLf + copytext
+            cliptext = cliptext + vbCrLf & "---------------------------"
             Try
-                My.Computer.Clipboard.SetText(sasyd)
+                My.Computer.Clipboard.SetText(cliptext)
             Catch ex As System.Runtime.InteropServices.ExternalException
                 sharedclass.msgboxex("Error", "Copy error. Please try again.", "Error", MessageBoxIcon.Error)
             End Try
@@ -446,9 +446,9 @@ Partial Public Class MsgBoxntex
             label2.MaximumSize = New Size(label2.MaximumSize.Width - f, label2.MaximumSize.Height)
         End If
         ' Collapsing to zero first makes the final size come from panel1 plus the button strip
-        ' height an. MinimumSize and MaximumSize still clamp both assignments.
+        ' height outerHeight. MinimumSize and MaximumSize still clamp both assignments.
         Me.Size = New Size(0, 0)
-        Me.Size = New Size(panel1.Size.Width, panel1.Size.Height + an)
+        Me.Size = New Size(panel1.Size.Width, panel1.Size.Height + outerHeight)
         Me.PerformAutoScale()
 
         ' This check runs after resizing, so at least one result must be assigned (through Buttons

@@ -22,7 +22,7 @@ Public Class msgbox
     Private m_defBtnUs As Boolean
     Private m_topmost As Boolean
     Private m_iconx As Image
-    Private an As Integer
+    Private outerHeight As Integer
     Private m_icons As MessageBoxIcon
     Private noicon As Boolean = True
     Private custicon As Boolean = True
@@ -40,7 +40,7 @@ Public Class msgbox
     Private OnecloseAllow As Boolean = True
     Private usedCancelCloseAllow As Boolean = True
     Private allcloseAllow As Boolean = False
-    Private mgm As String
+    Private m_message As String
     Private m_sound As System.Media.SystemSound = System.Media.SystemSounds.Beep
     Private m_DefaultButton As MessageBoxDefaultButton
     Private m_NoSetKyotu As Boolean = False
@@ -86,7 +86,7 @@ Public Class msgbox
             MsgBoxntex.Leftaccprt = m_leftaccprt
             MsgBoxntex.dialogtitle = m_dialogtitle
             MsgBoxntex.Buttons = m_buttons
-            MsgBoxntex.message = mgm
+            MsgBoxntex.message = m_message
             ' Explicit results reach the form only if Btn1d, Btn2d or Btn3d was set after Buttons,
             ' or Buttons was never set.
             If buttonO = False Then
@@ -150,7 +150,7 @@ Public Class msgbox
             MsgBoxex.messagetitle = m_messagetitle
             MsgBoxex.Leftaccprt = m_leftaccprt
             MsgBoxex.dialogtitle = m_dialogtitle
-            MsgBoxex.message = mgm
+            MsgBoxex.message = m_message
             MsgBoxex.Buttons = m_buttons
             If buttonO = False Then
                 ' Same packing and reversal as for MsgBoxntex. Example: OK, Cancel, None becomes
@@ -420,10 +420,10 @@ Public Class msgbox
 
     Public Property message() As String
         Get
-            message = mgm
+            message = m_message
         End Get
         Set(ByVal Value As String)
-            mgm = Value
+            m_message = Value
         End Set
     End Property
 
