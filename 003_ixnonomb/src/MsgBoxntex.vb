@@ -426,24 +426,24 @@ Partial Public Class MsgBoxntex
         Dim sizly As Integer
         sizlx = Me.Size.Width
         sizly = Me.Size.Height
-        Dim c As Integer
-        Dim e1x As Integer
-        Dim f As Integer
+        Dim freedWidth As Integer
+        Dim labelLeft As Integer
+        Dim shift As Integer
         ' With no icon, the label takes the picture's place and its width limit grows by the space
         ' it moved.
         If noicon = True Then
             pictureBox1.Visible = False
-            c = label2.Left - pictureBox1.Left
+            freedWidth = label2.Left - pictureBox1.Left
             label2.Left = pictureBox1.Left
-            label2.MaximumSize = New Size(label2.MaximumSize.Width + c, label2.MaximumSize.Height)
+            label2.MaximumSize = New Size(label2.MaximumSize.Width + freedWidth, label2.MaximumSize.Height)
         Else
             ' The label starts just right of the icon and its margin. Example: picture left 12,
-            ' width 32, right margin 3 gives 47. If the label was at 50, f is -3 and the width
+            ' width 32, right margin 3 gives 47. If the label was at 50, shift is -3 and the width
             ' limit grows by 3.
-            e1x = pictureBox1.Left + pictureBox1.Width + pictureBox1.Margin.Right
-            f = e1x - label2.Left
-            label2.Left = e1x
-            label2.MaximumSize = New Size(label2.MaximumSize.Width - f, label2.MaximumSize.Height)
+            labelLeft = pictureBox1.Left + pictureBox1.Width + pictureBox1.Margin.Right
+            shift = labelLeft - label2.Left
+            label2.Left = labelLeft
+            label2.MaximumSize = New Size(label2.MaximumSize.Width - shift, label2.MaximumSize.Height)
         End If
         ' Collapsing to zero first makes the final size come from panel1 plus the button strip
         ' height outerHeight. MinimumSize and MaximumSize still clamp both assignments.
