@@ -28,8 +28,8 @@ Public Partial Class verinfo
         groupBox1.Scale(New SizeF(1.0F, 1.0F))
         textBox1.Text = ""
         textBox1.Select(0, 0)
-        ' Must run after L_gpsize is taken. tempduio starts True to match the visible group box,
-        ' so this call shrinks the form by the group box height.
+        ' Must run after L_gpsize is taken. m_ShowTextBox starts True to match the visible group
+        ' box, so this call shrinks the form by the group box height.
         ShowTextBox = False
     End Sub
 #Region "ShortUse"
@@ -66,16 +66,16 @@ Public Partial Class verinfo
         End Set
     End Property
     Private L_gpsize As Integer = 0
-    Private tempduio As Boolean = True
+    Private m_ShowTextBox As Boolean = True
     ''' <summary>Отобразить или скрыть окошко с текстбоксом.</summary>
     Public Property ShowTextBox As Boolean
         Get
-            Return tempduio
+            Return m_ShowTextBox
         End Get
         Set(value As Boolean)
             ' Height changes only when the state really flips, so setting the same value twice
             ' does not grow or shrink the form twice.
-            If tempduio Xor value Then
+            If m_ShowTextBox Xor value Then
                 If value Then
                     groupBox1.Visible = True
                     Me.Height = Me.Height + L_gpsize
@@ -86,7 +86,7 @@ Public Partial Class verinfo
                 groupBox1.Height = L_gpsize
             End If
             groupBox1.Visible = value
-            tempduio = value
+            m_ShowTextBox = value
         End Set
     End Property
     Public Property ShowButton As Boolean
