@@ -338,7 +338,7 @@ Public Class MsgBoxex
                 btnt.Text = Abortl.Text
             Case DialogResult.Cancel
                 btnt.Text = Cancell.Text
-                CancelButton = CType(btnt, IButtonControl)
+                CancelButton = btnt
                 cancelcnt += 1
             Case DialogResult.Ignore
                 btnt.Text = Ignorel.Text
