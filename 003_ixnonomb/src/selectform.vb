@@ -302,7 +302,7 @@ Partial Public Class selectform
         changed = True
         oldw = Size.Width
         oldh = Size.Height
-        ' determine the length:buttons area는 panel1あるいはbutton11
+        ' determine the length:buttons areaは panel1あるいはbutton11
         If hideCancel Then
             Me.Height = Me.Height - (panel1.Height)
             panelRemoved = True
