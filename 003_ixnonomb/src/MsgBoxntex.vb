@@ -24,14 +24,14 @@ Partial Public Class MsgBoxntex
     Public Sub New()
 
         InitializeComponent()
-        Dim openddx As Integer
-        Dim openddy As Integer
+        Dim sc_w As Integer
+        Dim sc_h As Integer
         Dim buttonsHeight As Integer
         Dim fo As Font
         Dim scaled As Graphics
 
-        openddx = Me.Size.Width
-        openddy = Me.Size.Height
+        sc_w = Me.Size.Width
+        sc_h = Me.Size.Height
 
         Me.Font = SystemFonts.MessageBoxFont
         scaled = panel1.CreateGraphics
@@ -56,7 +56,7 @@ Partial Public Class MsgBoxntex
         ' example 1080 - 125 = 955.
         label2.MaximumSize = New Size(CInt(580 * Me.AutoScaleFactor.Width * (scaled.DpiX / 96)), My.Computer.Screen.Bounds.Size.Height _
                                                   - CInt(100 * Me.AutoScaleFactor.Height * (scaled.DpiY / 96)))
-        SetDesktopLocation(Me.Location.X - ((Me.Size.Width - openddx) / 2), Me.Location.Y - ((Me.Size.Height - openddy) / 2))
+        SetDesktopLocation(Me.Location.X - ((Me.Size.Width - sc_w) / 2), Me.Location.Y - ((Me.Size.Height - sc_h) / 2))
         scaled.Dispose()
     End Sub
 
