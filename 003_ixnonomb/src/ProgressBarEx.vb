@@ -19,19 +19,19 @@ Public Class ProgressBarEx
     <DefaultValue(False), Category("Behavior")> _
     Public Property UseSmoothReverse() As Boolean
         Get
-            Return m_usenote
+            Return m_UseSmoothReverse
         End Get
         Set(ByVal Value As Boolean)
             ' Below Windows major version 6, enabling is ignored at run time, though the designer
             ' still accepts it.
             If System.Environment.OSVersion.Version.Major < 6 And Value And Not Me.DesignMode Then Exit Property
 
-            m_usenote = Value
+            m_UseSmoothReverse = Value
             Me.RecreateHandle() 'ハンドルの再構築を要求する
         End Set
     End Property
 
-    Private m_usenote As Boolean = False
+    Private m_UseSmoothReverse As Boolean = False
 
 
     'プロパティ
@@ -42,7 +42,7 @@ Public Class ProgressBarEx
         Get
             'ベースのスタイルの設定を取得する
             Dim cp As CreateParams = MyBase.CreateParams
-            If (m_usenote And System.Environment.OSVersion.Version.Major >= 6) Then
+            If (m_UseSmoothReverse And System.Environment.OSVersion.Version.Major >= 6) Then
                 cp.Style = cp.Style Or PBS_SMOOTHREVERSE
             End If
             Return cp
@@ -86,19 +86,20 @@ Public Class ProgressBarEx
     Private m_State As BarState
     <EditorBrowsable()> _
     Protected Overrides Sub DefWndProc(ByRef m As Message)
-        Dim SB As Boolean = False
+        Dim pausedHere As Boolean = False
         ' With UseHen on and the state Normal, the bar is put in Paused while the base handler
-        ' processes this message. SB marks that this call did it, so Normal is restored only then.
+        ' processes this message. pausedHere marks that this call did it, so Normal is restored
+        ' only then.
         If m.Msg = &H400 + 2 And m_UseHen AndAlso State = BarState.Normal And System.Environment.OSVersion.Version.Major >= 6 Then
             sharedclass.SetState(Me, BarState.Paused)
-            SB = True
+            pausedHere = True
         End If
         MyBase.DefWndProc(m)
         ' When the state is not Normal, this message goes to the base handler a second time.
         If m.Msg = &H400 + 2 AndAlso State <> BarState.Normal And System.Environment.OSVersion.Version.Major >= 6 Then
             MyBase.DefWndProc(m)
         End If
-        If m.Msg = &H400 + 2 And m_UseHen And SB And System.Environment.OSVersion.Version.Major >= 6 Then
+        If m.Msg = &H400 + 2 And m_UseHen And pausedHere And System.Environment.OSVersion.Version.Major >= 6 Then
             sharedclass.SetState(Me, BarState.Normal)
         End If
     End Sub
