@@ -10,7 +10,7 @@ Partial Public Class idorkeyinputbox
     ''' five groups of five and 29 characters, which matches the MaxLength default.
     ''' </summary>
     Private m_separatedPoints As Integer() = {5, 11, 17, 23}
-    Private fhj As Boolean = False
+    Private deleteKeyDown As Boolean = False
     Dim m_allowchars As String = "1234567890QWERTYUPASDFGHJKLXCVBNM"
     Private m_IsShowBallon As Boolean = False
     Private oldtxt As String = ""
@@ -26,10 +26,10 @@ Partial Public Class idorkeyinputbox
         ' Replaces the Japanese balloon text set by the designer with localized strings.
         TTip.Tag = res.gettext(langtext.isnotallowed)
         TTip.ToolTipTitle = res.gettext(langtext.charnotallow)
-        m_replaseTable2 = New Dictionary(Of Char, Char)
-        m_replaseTable2.Add("O"c, "0"c)
-        m_replaseTable2.Add("I"c, "1"c)
-        m_replaseTable2.Add("Z"c, "2"c)
+        m_replaseTable = New Dictionary(Of Char, Char)
+        m_replaseTable.Add("O"c, "0"c)
+        m_replaseTable.Add("I"c, "1"c)
+        m_replaseTable.Add("Z"c, "2"c)
     End Sub
     <Localizable(True), _
     Category("Format"), _
@@ -83,9 +83,9 @@ Partial Public Class idorkeyinputbox
     Public Sub IdkeytextboxTextChanged(sender As Object, e As EventArgs)
         Dim sst As Integer
         sst = idkeytextbox.SelectionStart
-        Dim bbb As Integer = 0
+        Dim oldOffset As Integer = 0
         If idkeytextbox.Text.Length > oldtxt.Length Then
-            bbb = -1
+            oldOffset = -1
         End If
         If sst = idkeytextbox.Text.Length Then
             ' Select clamps a start past the text to its end, so 99, which is past the default
@@ -94,7 +94,7 @@ Partial Public Class idorkeyinputbox
         ElseIf bkspflg = False And chkflg = False And haifun = False Then
             If sst <= oldtxt.Length Then
                 If idkeytextbox.SelectionStart > 0 Then
-                    If oldtxt.Substring(idkeytextbox.SelectionStart + bbb, 1) = m_separatedChar Then
+                    If oldtxt.Substring(idkeytextbox.SelectionStart + oldOffset, 1) = m_separatedChar Then
                         sst += 1
                         idkeytextbox.SelectionStart += 1
                     End If
@@ -103,18 +103,16 @@ Partial Public Class idorkeyinputbox
         End If
 
         TTip.Hide(idkeytextbox)
-        Dim gg2 As String = idkeytextbox.Text
-        Dim allchar As String = m_allowchars
-        Dim fg As Boolean = False
+        Dim replaced As Boolean = False
         ' Assigning Text raises TextChanged again, and that nested call runs the remaining steps
         ' on the new text. This call only puts the caret back and returns.
-        For Each re2 As KeyValuePair(Of Char, Char) In m_replaseTable2
-            If idkeytextbox.Text.IndexOf(re2.Key.ToString) <> -1 Then
-                idkeytextbox.Text = idkeytextbox.Text.Replace(re2.Key.ToString, re2.Value.ToString)
-                fg = True
+        For Each pair As KeyValuePair(Of Char, Char) In m_replaseTable
+            If idkeytextbox.Text.IndexOf(pair.Key.ToString) <> -1 Then
+                idkeytextbox.Text = idkeytextbox.Text.Replace(pair.Key.ToString, pair.Value.ToString)
+                replaced = True
             End If
         Next
-        If fg Then
+        If replaced Then
             idkeytextbox.Select(sst, 0)
             chkflg = True
             Return
@@ -122,16 +120,15 @@ Partial Public Class idorkeyinputbox
         ' An edit that leaves the caret on a separator index moves it past the separator that goes
         ' there. This is skipped while Back or Delete is down, so deleting does not jump forward.
         Dim indx As Integer = Array.IndexOf(m_separatedPoints, sst)
-        If Array.IndexOf(m_separatedPoints, sst) >= 0 And fhj = False Then
+        If Array.IndexOf(m_separatedPoints, sst) >= 0 And deleteKeyDown = False Then
             sst += 1
         End If
         Dim t As String = ""
-        Dim reterr As Boolean = False
         ' Only the first bad character is removed here; the Text assignment re-enters this handler
         ' for the rest. Separator indexes are skipped because the insertion step below owns them.
         For i As Integer = 0 To idkeytextbox.Text.Length - 1
             If Array.IndexOf(m_separatedPoints, i) >= 0 Then Continue For
-            If allchar.IndexOf(CChar(idkeytextbox.Text.Substring(i, 1)), 0) = -1 Then
+            If m_allowchars.IndexOf(CChar(idkeytextbox.Text.Substring(i, 1)), 0) = -1 Then
                 t = idkeytextbox.Text.Substring(i, 1)
                 idkeytextbox.Text = idkeytextbox.Text.Remove(i, 1)
                 idkeytextbox.Select(sst, 0)
@@ -244,7 +241,7 @@ skip:
             idkeytextbox.MaxLength = value
         End Set
         Get
-            Return CInt(idkeytextbox.MaxLength)
+            Return idkeytextbox.MaxLength
         End Get
     End Property
     <Category("Appearance")> _
@@ -267,7 +264,7 @@ skip:
             idkeytextbox.Text = value
         End Set
         Get
-            Return CType(idkeytextbox.Text, String)
+            Return idkeytextbox.Text
         End Get
     End Property
     <Category("Appearance"), _
@@ -280,7 +277,7 @@ skip:
             idkeytextbox.CueBanner = value
         End Set
         Get
-            Return CType(idkeytextbox.CueBanner, String)
+            Return idkeytextbox.CueBanner
         End Get
     End Property
     <Category("Behavior")> _
@@ -294,26 +291,26 @@ skip:
     End Property
 
     ''' <summary>
-    ''' fhj marks Back or Delete, and bkspflg marks Back only. Both steer the caret handling in
-    ''' TextChanged.
+    ''' deleteKeyDown marks Back or Delete, and bkspflg marks Back only. Both steer the caret
+    ''' handling in TextChanged.
     ''' </summary>
     Public Sub IdkeytextboxKeyDown(sender As Object, e As KeyEventArgs)
         bkspflg = False
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
-            fhj = True
+            deleteKeyDown = True
             haifun = False
             If e.KeyCode = Keys.Back Then
                 bkspflg = True
             End If
         Else
-            fhj = False
+            deleteKeyDown = False
         End If
 
 
     End Sub
     Public Sub IdkeytextboxKeyUp(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
-            fhj = False
+            deleteKeyDown = False
         End If
     End Sub
 
@@ -342,18 +339,18 @@ skip:
         End Set
     End Property
 
-    Private m_replaseTable2 As Dictionary(Of Char, Char)
+    Private m_replaseTable As Dictionary(Of Char, Char)
     <Category("Format"), _
   Browsable(True), _
 Localizable(True)> _
     Public Property ReplaseTable4 As String()
         Get
             ' Each pair is returned as a two-character string, the same form the setter reads.
-            Dim lst(m_replaseTable2.Count - 1) As String
+            Dim lst(m_replaseTable.Count - 1) As String
             Dim cnt As Integer = 0
-            For Each dic As KeyValuePair(Of Char, Char) In m_replaseTable2
-                lst(cnt) = dic.Key
-                lst(cnt) &= dic.Value
+            For Each pair As KeyValuePair(Of Char, Char) In m_replaseTable
+                lst(cnt) = pair.Key
+                lst(cnt) &= pair.Value
                 cnt += 1
             Next
             Return lst
@@ -361,11 +358,11 @@ Localizable(True)> _
         Set(value As String())
             ' The first two characters of each entry form the key and its replacement. Shorter
             ' entries are skipped, and a repeated key makes Dictionary.Add throw.
-            m_replaseTable2.Clear()
+            m_replaseTable.Clear()
             For i As Integer = 0 To value.Length - 1
                 If value(i).Length >= 2 Then
-                    m_replaseTable2.Add(value(i)(0), _
-                                        value(i)(1))
+                    m_replaseTable.Add(value(i)(0), _
+                                       value(i)(1))
                 End If
             Next
         End Set
@@ -401,14 +398,14 @@ Localizable(True)> _
         Else
             ' Only the local copy is swapped for the check. The typed look-alike still reaches the
             ' box, and TextChanged replaces it there.
-            For Each re2 As KeyValuePair(Of Char, Char) In m_replaseTable2
-                If KeyChar = re2.Key Then
-                    KeyChar = re2.Value
+            For Each pair As KeyValuePair(Of Char, Char) In m_replaseTable
+                If KeyChar = pair.Key Then
+                    KeyChar = pair.Value
                     Exit For
                 End If
             Next
-            ' Nothing is blocked while Back or Delete is down (fhj).
-            If m_allowchars.Insert(0, m_separatedChar).IndexOf(KeyChar) = -1 And fhj = False Then
+            ' Nothing is blocked while Back or Delete is down (deleteKeyDown).
+            If m_allowchars.Insert(0, m_separatedChar).IndexOf(KeyChar) = -1 And deleteKeyDown = False Then
                 e.Handled = True
                 System.Media.SystemSounds.Beep.Play()
                 If m_IsShowBallon Then
