@@ -15,14 +15,14 @@ Public Class ButtonwithNote
         ' below.
         Me.label2.Size = New Size(Me.Size.Width - Me.label2.Location.X, Me.label2.Size.Height)
 
-        ' Panel1 holds the command-link button, and Panel3 holds the fallback button and label.
+        ' panel1 holds the command-link button, and panel3 holds the fallback button and label.
         ' Exactly one of them is visible.
         If Environment.OSVersion.Version.Major >= 6 And Environment.OSVersion.Platform = PlatformID.Win32NT Then
-            Panel3.Visible = False
-            Panel1.Visible = True
+            panel3.Visible = False
+            panel1.Visible = True
         Else
-            Panel3.Visible = True
-            Panel1.Visible = False
+            panel3.Visible = True
+            panel1.Visible = False
         End If
         Call Me.RecreateHandle()
 
@@ -43,7 +43,7 @@ Public Class ButtonwithNote
             ' Both layouts get the note, so either panel shows the same text. The getter reads
             ' only the label.
             label2.Text = value
-            Buttonex1.Note = value
+            buttonex1.Note = value
             Me.label2.Size = New Size(Me.Size.Width - Me.label2.Location.X, Me.label2.Size.Height)
         End Set
     End Property
@@ -57,7 +57,7 @@ Public Class ButtonwithNote
         Set(ByVal value As String)
             ' Text and Text2 share the same two backing buttons.
             Me.button2.Text = value
-            Buttonex1.Text = value
+            buttonex1.Text = value
         End Set
     End Property
 
@@ -68,7 +68,7 @@ Public Class ButtonwithNote
         End Get
         Set(ByVal value As String)
             Me.button2.Text = value
-            Buttonex1.Text = value
+            buttonex1.Text = value
         End Set
     End Property
 
@@ -80,7 +80,7 @@ Public Class ButtonwithNote
             ' The value is copied to both inner buttons, so whichever is visible closes a dialog
             ' with this result.
             button2.DialogResult = value
-            Buttonex1.DialogResult = value
+            buttonex1.DialogResult = value
         End Set
     End Property
 
@@ -100,18 +100,18 @@ Public Class ButtonwithNote
 
                 If Not Me.DesignMode Then
                     If Environment.OSVersion.Version.Major >= 6 And Environment.OSVersion.Platform = PlatformID.Win32NT Then
-                        Me.Panel3.Visible = False
+                        Me.panel3.Visible = False
                         Me.panel1.Visible = True
                     Else
                         Me.label2.Size = New Size(Me.Size.Width - Me.label2.Location.X, Me.label2.Size.Height)
-                        Me.Panel3.Visible = True
+                        Me.panel3.Visible = True
                         Me.panel1.Visible = False
                     End If
                     Call Me.RecreateHandle()
                 Else
                     Me.label2.Size = New Size(Me.Size.Width - Me.label2.Location.X, Me.label2.Size.Height)
                     ' In the designer, the value picks the panel directly.
-                    Me.Panel3.Visible = Not value
+                    Me.panel3.Visible = Not value
                     Me.panel1.Visible = value
                     Call Me.RecreateHandle()
                 End If
@@ -125,7 +125,7 @@ Public Class ButtonwithNote
             Return buttonex1.ShiledShow
         End Get
         Set(ByVal value As Boolean)
-            Buttonex1.ShiledShow = value
+            buttonex1.ShiledShow = value
         End Set
     End Property
 
