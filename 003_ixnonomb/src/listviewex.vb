@@ -40,13 +40,13 @@ Public Class ListViewEx
 
                 If (m_useAllCheckBox And Environment.OSVersion.Version.Major >= 6) Then
                     Dim headerH As Integer
-                    Dim dword As Integer
+                    Dim headerStyle As Integer
                     headerH = sharedclass.GetHeaderControl(Me)
                     ' Index -16 is the window style; the existing header style bits are kept and
                     ' only the checkbox bit is added.
-                    dword=GetWindowInteger(headerH, -16)
-                    dword = dword Or HDS_CHECKBOXES
-                    SetWindowInteger(headerH, -16, dword)
+                    headerStyle=GetWindowInteger(headerH, -16)
+                    headerStyle = headerStyle Or HDS_CHECKBOXES
+                    SetWindowInteger(headerH, -16, headerStyle)
                     ' A list-view extended style, set by message rather than in the window's ExStyle.
                     sharedclass.SendMessage(Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, LVS_EX_AUTOCHECKSELECT, LVS_EX_AUTOCHECKSELECT)
                 End If
@@ -58,9 +58,7 @@ Public Class ListViewEx
     Protected Overrides ReadOnly Property CreateParams() _
                             As System.Windows.Forms.CreateParams
         Get
-            Dim cp As CreateParams = MyBase.CreateParams
-
-            Return cp
+            Return MyBase.CreateParams
         End Get
     End Property
 
