@@ -163,8 +163,7 @@ Public Class buttonex
                     ' The menu opens at the button's lower-left corner.
                     ContextMenuStrip.Show(Me, New Point(0, Size.Height))
                 Else
-                    Dim e As New EventArgs
-                    OnDropdownButtonClick(e)
+                    OnDropdownButtonClick(New EventArgs)
                 End If
             End If
         End If
