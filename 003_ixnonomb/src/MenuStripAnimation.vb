@@ -64,7 +64,7 @@ Public Class MenuStripAnimation
     ''' For example, mode 4 with syurui 0 gives &amp;H60004, a downward slide.
     ''' </summary>
     Public Function GetKV(ByVal mode As Integer, ByVal syurui As Integer) As Integer
-        Dim tv As Integer = 393216
+        Dim flags As Integer = 393216
 
         ' Mode 5 picks 2 or 3 at random, because Next(2) returns only 0 or 1.
         If mode = 5 Then
@@ -76,25 +76,25 @@ Public Class MenuStripAnimation
             Case 0
                 If SystemInformation.IsMenuAnimationEnabled Then
                     If SystemInformation.IsMenuFadeEnabled Then
-                        tv = tv + &H80000
+                        flags = flags + &H80000
                     Else
-                        tv = tv + syusen(syurui)
+                        flags = flags + syusen(syurui)
                     End If
                 Else
                     ' Menu animation is turned off in system settings, so every flag is
                     ' dropped, including the base.
-                    tv = &H0
+                    flags = &H0
                 End If
             Case 1
-                tv = tv + &H80000
+                flags = flags + &H80000
             Case 2
-                tv = tv + &H4
+                flags = flags + &H4
             Case 3
-                tv = tv + &H5
+                flags = flags + &H5
             Case 4
-                tv = tv + syusen(syurui)
+                flags = flags + syusen(syurui)
         End Select
-        GetKV = tv
+        GetKV = flags
     End Function
 
     ''' <summary>
