@@ -40,7 +40,7 @@ Partial Public Class idorkeyinputbox
 			Me.m_separatedPoints = value
 		End Set
 	End Property
-	Private fhj As Boolean = False
+	Private deleting As Boolean = False
 	Private m_allowchars As String = "1234567890QWERTYUPASDFGHJKLXCVBNM"
 	Property AllowChars() As String
 		Get
@@ -70,8 +70,6 @@ Partial Public Class idorkeyinputbox
 			posi = 99
 		End If
 		Me.TTip.Hide(Me.idkeytextbox)
-		Dim beforeText As String = Me.idkeytextbox.Text
-		Dim beChatst As String = m_allowchars
 		' Look-alike letters become digits. Setting Text raises TextChanged again, so this
 		' pass stops and the nested call goes on with the rewritten text.
 		If idkeytextbox.Text.IndexOf("O") <> -1 _
@@ -90,18 +88,18 @@ Partial Public Class idorkeyinputbox
 
 		' When typing lands on a separator position, the caret steps past the separator about
 		' to be inserted. This is skipped after Backspace or Delete.
-		If i >= 0 And fhj = False Then
+		If i >= 0 And deleting = False Then
 			posi = posi + 1
 		End If
 		' Only one disallowed character is removed per pass, and separator positions are not
 		' checked.
-		For i3 As Integer = 0 To idkeytextbox.Text.Length - 1
-			If Array.IndexOf(m_separatedPoints, i3) < 0 Then
-				If beChatst.IndexOf _
-				(CChar(idkeytextbox.Text.Substring(i3, 1))) = -1 Then
-					idkeytextbox.Text = idkeytextbox.Text.Remove(i3, 1)
+		For charIndex As Integer = 0 To idkeytextbox.Text.Length - 1
+			If Array.IndexOf(m_separatedPoints, charIndex) < 0 Then
+				If m_allowchars.IndexOf _
+				(CChar(idkeytextbox.Text.Substring(charIndex, 1))) = -1 Then
+					idkeytextbox.Text = idkeytextbox.Text.Remove(charIndex, 1)
 					' A character removed before the caret leaves the caret where it was typed.
-					idkeytextbox.Select(Math.Min(i3, posi), 0)
+					idkeytextbox.Select(Math.Min(charIndex, posi), 0)
 					If m_IsShowBallon Then
 						Me.TTip.Show(TTip.Tag, Me.idkeytextbox)
 
@@ -116,9 +114,9 @@ Partial Public Class idorkeyinputbox
 		' Substring throws once the text is shorter than a separator position. That is the
 		' normal path for a partial key, which is reported as not complete.
 		Try
-			For Each i2 As Integer In m_separatedPoints
-				If Not (idkeytextbox.Text.Substring(i2, 1) = m_separatedChar) Then
-					idkeytextbox.Text = idkeytextbox.Text.Insert(i2, m_separatedChar)
+			For Each separatorIndex As Integer In m_separatedPoints
+				If Not (idkeytextbox.Text.Substring(separatorIndex, 1) = m_separatedChar) Then
+					idkeytextbox.Text = idkeytextbox.Text.Insert(separatorIndex, m_separatedChar)
 					idkeytextbox.Select(posi, 0)
 					Exit Sub
 				End If
@@ -225,20 +223,20 @@ Partial Public Class idorkeyinputbox
 		End Set
 	End Property
 	''' <summary>
-	''' fhj is True while Backspace or Delete drives the edit. KeyUp clears it only for
+	''' deleting is True while Backspace or Delete drives the edit. KeyUp clears it only for
 	''' Backspace.
 	''' </summary>
 	Public Sub IdkeytextboxKeyDown(sender As Object, e As KeyEventArgs)
 
 		If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
-			fhj = True
+			deleting = True
 		Else
-			fhj = False
+			deleting = False
 		End If
 	End Sub
 	Sub IdkeytextboxKeyUp(sender As Object, e As KeyEventArgs)
 		If e.KeyCode = Keys.Back Then
-			fhj = False
+			deleting = False
 		End If
 	End Sub
 End Class
