@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.IO
 Partial Class ErrorReportForm
     Dim rw As regwid
-    Dim ex As expron
+    Dim exceptionForm As expron
     Dim wc As New WebClient
     Sub New()
         ' この呼び出しは、Windows フォーム デザイナで必要です。
@@ -15,7 +15,7 @@ Partial Class ErrorReportForm
     ''' </summary>
     Friend Sub ShowForReport(ByVal regwid As regwid, ByVal exp As expron)
         rw = regwid
-        ex = exp
+        exceptionForm = exp
         Me.ShowDialog()
     End Sub
     Sub SendLoad(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -72,7 +72,7 @@ Partial Class ErrorReportForm
                 ten = "Lcode未登録"
             End If
             ' rw.url must end with a slash, since "ibbs.cgi" is appended directly.
-            Dim url As String = rw.url & "ibbs.cgi"
+            Dim postUrl As String = rw.url & "ibbs.cgi"
             jto.Text = "サーバーへ情報を送信中..."
             jto.Update()
             ' delkey is the first 8 characters of KeyId as text, so KeyId needs at least 8 digits.
@@ -81,13 +81,13 @@ Partial Class ErrorReportForm
                      {"name", ten}, _
                      {"delkey", CStr(kid).Substring(0, 8)}, _
                      {"d_may", "Code:" & code & ",kid:" & rw.KeyId}, _
-                     {"comment", ex.ExceptionTextBox.Text}, _
+                     {"comment", exceptionForm.ExceptionTextBox.Text}, _
                      {"icon", "randam"}}
 
             '送信
             AddHandler wc.UploadValuesCompleted, AddressOf sendC
             ' This returns at once. sendC gets the result, and t2 stops waiting after 15000 ms.
-            wc.UploadValuesAsync(New Uri(url), postDatas)
+            wc.UploadValuesAsync(New Uri(postUrl), postDatas)
             jto.Text = "サーバーからの応答を待っています.."
             jto.Update()
             t2.Enabled = True
@@ -102,17 +102,17 @@ Partial Class ErrorReportForm
     Sub sendC(ByVal sender As Object, ByVal e As System.Net.UploadValuesCompletedEventArgs)
         jto.Text = "サーバーからの応答を待っています.."
         jto.Update()
-        Dim what As String = ""
-        Dim pu As String = ""
+        Dim status As String = ""
+        Dim detail As String = ""
         Try
             ' e.Result throws TargetInvocationException if the upload failed or was cancelled.
             ' InnerException carries the real error.
             Dim resString As String = System.Text.Encoding.UTF8.GetString(e.Result)
-            Dim srd As New System.IO.StringReader(resString)
+            Dim reader As New System.IO.StringReader(resString)
             ' The first line is the status and the second is the URL or the error text. A missing
             ' line gives Nothing.
-            what = srd.ReadLine
-            pu = srd.ReadLine
+            status = reader.ReadLine
+            detail = reader.ReadLine
         Catch ex As System.Reflection.TargetInvocationException
             inf.Text = "送信中にエラーが発生しました。"
             jto.Text = ex.InnerException.Message
@@ -128,21 +128,21 @@ Partial Class ErrorReportForm
 
         jto.Text = "サーバーからの応答を分析中..."
         jto.Update()
-        Select Case what
+        Select Case status
             Case "OK"
-                url.Text = pu
+                url.Text = detail
                 inf.Text = "エラー報告を送信しました。"
                 jto.Text = "この報告の状態は、下記のURLで確認できます。"
                 url.Visible = True
                 button1.Text = "閉じる(&C)"
             Case "ERROR"
                 inf.Text = "送信中にエラーが発生しました。"
-                jto.Text = "エラー:" & pu
+                jto.Text = "エラー:" & detail
                 ret.Visible = True
 
             Case Else
                 inf.Text = "送信中にエラーが発生しました。"
-                jto.Text = "サーバーが不明な応答を返しました。:" & what
+                jto.Text = "サーバーが不明な応答を返しました。:" & status
                 ret.Visible = True
 
         End Select
