@@ -82,8 +82,8 @@ Friend Class expron
 	''' this handler returns.
 	''' </summary>
 	Public Sub Button1Click(ByVal sender As Object, ByVal e As EventArgs)
-		Dim dge As New ErrorReportForm
-		dge.ShowForReport(rw, Me)
+		Dim reportForm As New ErrorReportForm
+		reportForm.ShowForReport(rw, Me)
 	End Sub
 
 	Public Sub SheLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
