@@ -101,11 +101,11 @@ Public Partial Class BuyLic
         End Sub
 	
 	Public Sub editonload(name() As String, allow() As Boolean)
-		Dim s1 As String
+		Dim editionName As String
             editonB.Items.Clear()
             ReDim evalkeyindex(0)
 
-            Dim shu, shu1 As Integer, cn1 As String = ""
+            Dim shu, shu1 As Integer, itemText As String = ""
             shu = 0
             shu1 = 0
             ' A Nothing allow array ends the loop here and leaves the list empty.
@@ -120,8 +120,8 @@ Public Partial Class BuyLic
                         ' Edition numbers are 1-based, so allow(i) pairs with name(i + 1).
                         ' Example: allow = {False, True, True} lists name(2)(2) and name(3)(3) and
                         ' sets evalkeyindex = {1, 2}.
-                        cn1 = name(shu + 1) & "(" & shu + 1 & ")"
-                        editonB.Items.Add(cn1)
+                        itemText = name(shu + 1) & "(" & shu + 1 & ")"
+                        editonB.Items.Add(itemText)
                     End If
                     shu = shu + 1
                 Next
@@ -144,9 +144,9 @@ Public Partial Class BuyLic
             EditonB2.Items.Clear()
             shu = 0
             ' Every name is listed here, including index 0, each with its own index.
-            For Each s1 In name
-                cn1 = s1 & "(" & shu & ")"
-                EditonB2.Items.Add(cn1)
+            For Each editionName In name
+                itemText = editionName & "(" & shu & ")"
+                EditonB2.Items.Add(itemText)
                 shu = shu + 1
             Next
             If EditonB2.Items.Count = 0 Then
