@@ -50,8 +50,7 @@ Public Class IdInputUI
         ' The Me.InitializeComponent call is required for Windows Forms designer support.
         Me.InitializeComponent
         Me.Font = System.Drawing.SystemFonts.MessageBoxFont
-        Dim f As Font = New Font(Me.Font.FontFamily, 17.75!, FontStyle.Bold, GraphicsUnit.Point)
-        Me.label4.Font = f
+        Me.label4.Font = New Font(Me.Font.FontFamily, 17.75!, FontStyle.Bold, GraphicsUnit.Point)
     End Sub
     
     ''' <summary>
@@ -151,18 +150,18 @@ Public Class IdInputUI
     
         checkval
         If (rw.EditonName1 Is Nothing) Then
-            Dim IC1 As Integer
+            Dim i As Integer
             ' ReDim takes the upper bound, so this makes PrimaryCodeKeys.Length + 1 entries.
             ReDim rw.EditonName1(rw.PrimaryCodeKeys.Length)
-            For IC1 = 0 To rw.PrimaryCodeKeys.Length
-                rw.EditonName1(IC1) = ""
+            For i = 0 To rw.PrimaryCodeKeys.Length
+                rw.EditonName1(i) = ""
             Next
         End If
         If (rw.EditonName1.Length - 1 < rw.PrimaryCodeKeys.Length) Then
-            Dim IC1 As Integer
+            Dim i As Integer
             ReDim Preserve rw.EditonName1(rw.PrimaryCodeKeys.Length)
-            For IC1 = rw.EditonName1.Length To rw.PrimaryCodeKeys.Length
-                rw.EditonName1(IC1) = ""
+            For i = rw.EditonName1.Length To rw.PrimaryCodeKeys.Length
+                rw.EditonName1(i) = ""
             Next
         End If
         
