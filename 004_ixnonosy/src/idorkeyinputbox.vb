@@ -40,7 +40,7 @@ Partial Public Class idorkeyinputbox
 			Me.m_separatedPoints = value
 		End Set
 	End Property
-	Private deleting As Boolean = False
+	Private deleteKeyDown As Boolean = False
 	Private m_allowchars As String = "1234567890QWERTYUPASDFGHJKLXCVBNM"
 	Property AllowChars() As String
 		Get
@@ -88,7 +88,7 @@ Partial Public Class idorkeyinputbox
 
 		' When typing lands on a separator position, the caret steps past the separator about
 		' to be inserted. This is skipped after Backspace or Delete.
-		If i >= 0 And deleting = False Then
+		If i >= 0 And deleteKeyDown = False Then
 			posi = posi + 1
 		End If
 		' Only one disallowed character is removed per pass, and separator positions are not
@@ -223,20 +223,20 @@ Partial Public Class idorkeyinputbox
 		End Set
 	End Property
 	''' <summary>
-	''' deleting is True while Backspace or Delete drives the edit. KeyUp clears it only for
+	''' deleteKeyDown is True while Backspace or Delete drives the edit. KeyUp clears it only for
 	''' Backspace.
 	''' </summary>
 	Public Sub IdkeytextboxKeyDown(sender As Object, e As KeyEventArgs)
 
 		If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
-			deleting = True
+			deleteKeyDown = True
 		Else
-			deleting = False
+			deleteKeyDown = False
 		End If
 	End Sub
 	Sub IdkeytextboxKeyUp(sender As Object, e As KeyEventArgs)
 		If e.KeyCode = Keys.Back Then
-			deleting = False
+			deleteKeyDown = False
 		End If
 	End Sub
 End Class
