@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 35, 38 and 40-45 of the guide that the other 004 test files leave out, through regwid as a
+''' What the other test files leave out, through regwid as a
 ''' host uses it: the start on a fresh install, the ID dialog, the crash dialog, the privacy policy,
 ''' the lock, the registry and product-list helpers, the initial setup and the operator tool. No test
 ''' makes an ID or key that the checks accept.
@@ -67,7 +67,7 @@ Public Class HostTests
         Return rw
     End Function
 
-    ''' <summary>Job 35: the first start on a machine finds no registration.</summary>
+    ''' <summary>The first start on a machine finds no registration.</summary>
     <Xunit.Fact>
     Public Sub Setup_FreshInstallIsNotRegistered()
         Using h As New TestHost()
@@ -89,7 +89,7 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 38: IdInputUI as the host's BackgroundAuthUI(..., showIDUI) shows it. OK comes on for a
+    ''' IdInputUI as the host's BackgroundAuthUI(..., showIDUI) shows it. OK comes on for a
     ''' complete ID; the ID is refused, OK goes off again, and nothing is registered.
     ''' </summary>
     <Xunit.Fact>
@@ -139,7 +139,7 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 40: the crash dialog. Continue is only open to one who typed "debug" in the hidden
+    ''' The crash dialog. Continue is only open to one who typed "debug" in the hidden
     ''' debug box; Close ends the program without a restart.
     ''' </summary>
     <Xunit.Fact>
@@ -184,7 +184,7 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>Job 41: the wizard's privacy button shows the policy given to setup, with no agree button.</summary>
+    ''' <summary>The wizard's privacy button shows the policy given to setup, with no agree button.</summary>
     <Xunit.Fact>
     Public Sub Polshow_ShowsThePolicy()
         Using h As New TestHost()
@@ -210,7 +210,7 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 42: one program of a product holds the lock; another gets False, and lockgui warns. A lock
+    ''' One program of a product holds the lock; another gets False, and lockgui warns. A lock
     ''' taken for background work does not serve the foreground.
     ''' </summary>
     <Xunit.Fact>
@@ -244,7 +244,7 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 42 across programs: while another process (tests/LockHolder) holds the lock, this one's
+    ''' Across programs: while another process (tests/LockHolder) holds the lock, this one's
     ''' TryLock is False and lockgui warns; once it unlocks, this one gets the lock.
     ''' </summary>
     <Xunit.Fact>
@@ -274,7 +274,7 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 43: values under the product's key (userD: the machine's, else the default user's), and
+    ''' Values under the product's key (userD: the machine's, else the default user's), and
     ''' the product list under regpath\softList that a suite's programs share. The list lives under
     ''' HKLM, so the host sets mah. The key is given the ACLSeted marker that checkACLReg writes on
     ''' Windows (not on Unix).
@@ -323,7 +323,7 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' Job 44: on this machine the product's settings are writable, so CheckUAC passes without the
+    ''' On this machine the product's settings are writable, so CheckUAC passes without the
     ''' elevated helper. The helper's side, syokisetei, with the hand-over CheckUAC leaves for it
     ''' (temp\num) and with the product given directly, writes the probe and marks the setup done.
     ''' </summary>
@@ -358,7 +358,7 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>Job 45: the operator tool opens for its test key only.</summary>
+    ''' <summary>The operator tool opens for its test key only.</summary>
     <Xunit.Fact>
     Public Sub ShowOnOffA_OpensOnlyWithItsTestKey()
         Using h As New TestHost()

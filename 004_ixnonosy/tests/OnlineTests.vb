@@ -43,7 +43,7 @@ Public NotInheritable Class StubServer
 End Class
 
 ''' <summary>
-''' Job 37, 39 and 40 of the guide: the online calls end in the server stand-in's refusal, and an
+''' The online calls end in the server stand-in's refusal, and an
 ''' error report goes to its board and can be read back.
 ''' </summary>
 Public Class OnlineTests
