@@ -449,14 +449,14 @@ Partial Public Class regwid
     End Function
     Public Function SubmitIdentity(ByVal ke As String, _
                           ByVal lan As String, ByVal pin As String, ByRef msgorid As String, ByVal swid As Boolean) As Boolean
-        Dim x1 As String
+        Dim xsid As String
         If swid = True Then
-            x1 = SecondarySerialId
+            xsid = SecondarySerialId
         Else
-            x1 = PrimarySerialId
+            xsid = PrimarySerialId
         End If
 
-        Return ids.idsx(ke, lan, pin, x1, url, msgorid)
+        Return ids.idsx(ke, lan, pin, xsid, url, msgorid)
     End Function
     Public Function getid() As String
 
@@ -489,8 +489,7 @@ Partial Public Class regwid
             xsid = PrimarySerialId
         End If
         ' The script name is appended straight to url, so url must end with a path separator.
-        Dim url1 As String = url + "moritapi2.php?sid=" + xsid
-        OpenPage(url1)
+        OpenPage(url + "moritapi2.php?sid=" + xsid)
     End Sub
     Public Sub showpayurl(ByVal lan As String, ByVal olke As String, ByVal oll As String, ByVal olp As String, Optional ByVal swid As Boolean = False)
 
@@ -501,8 +500,7 @@ Partial Public Class regwid
         Else
             xsid = PrimarySerialId
         End If
-        Dim url1 As String = url + "moritapi2.php?sid=" + xsid + "&rank=" + lan + "&ke=" + olke + "&zra=" + oll + "&pin=" + olp
-        OpenPage(url1)
+        OpenPage(url + "moritapi2.php?sid=" + xsid + "&rank=" + lan + "&ke=" + olke + "&zra=" + oll + "&pin=" + olp)
     End Sub
 
 
@@ -514,11 +512,11 @@ Partial Public Class regwid
         Dim NoValx As Boolean
         If _ehmhFlag Or kaiseM Then
             If userD Then
-                Dim value2 As String = strregreadmu(path, name, noval, NoValx)
+                Dim value As String = strregreadmu(path, name, noval, NoValx)
                 If NoValx Then
-                    value2 = strregreadu(".DEFAULT\" + path, name, noval, NoValx)
+                    value = strregreadu(".DEFAULT\" + path, name, noval, NoValx)
                 End If
-                Return value2
+                Return value
             Else
                 Return regtool.strregreadm(path, name, noval)
             End If

@@ -11,17 +11,17 @@ Partial Public Class regwid
             Dim u As New IdInputUI
             u.rw = Me
             Dim progress As New ProgressDialog
-            Dim u1 As New BackgroundAuthResualt
+            Dim authResult As New BackgroundAuthResualt
             ' When nined is set, the current registration is released online first. A cancel there
             ' stops the switch.
             If nined = True Then
-                u1 = u.UnAuthFlow(progress, False, Me)
+                authResult = u.UnAuthFlow(progress, False, Me)
                 If progress.Closing = False Then progress.Close()
-                If u1.errCode = "l_Cancel" Then Exit Sub
+                If authResult.errCode = "l_Cancel" Then Exit Sub
             Else
-                u1.Success = True
+                authResult.Success = True
             End If
-            If u1.Success = False AndAlso nined = True Then
+            If authResult.Success = False AndAlso nined = True Then
                 ' If that release fails, the switch goes ahead only on Yes. The default is No.
                 If sharedclass.msgboxex(ResourceStrings.GetText("IDInput_RegWc_Title"), ResourceStrings.GetText("IDInput_RegWc_Body"), Me.Text, System.Windows.Forms.MessageBoxIcon.Warning, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
                     Exit Sub
