@@ -1,5 +1,5 @@
 ''' <summary>
-''' Shared by the 004 tests: makes regwid as a host program does, for a product of its own (a unique
+''' Shared by these tests: makes regwid as a host program does, for a product of its own (a unique
 ''' name under Software\ixnonoTest), and removes that product's registry keys again on Dispose.
 ''' test.sh gives the run a fresh HOME and MONO_REGISTRY_PATH; url points at the local server
 ''' stand-in (stubs/server), which StubServer starts once per run.
