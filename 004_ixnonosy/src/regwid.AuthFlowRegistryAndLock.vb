@@ -144,13 +144,13 @@ Partial Public Class regwid
                         ' change and the welcome page skipped. Only nochangeid is restored
                         ' afterwards; SkipWelcome stays True. The form's outcome is not read, so
                         ' FinalResualt is returned unchanged.
-                        Dim b As Boolean
-                        b = Me.nochangeid
+                        Dim oldNochangeid As Boolean
+                        oldNochangeid = Me.nochangeid
                         Me.nochangeid = True
                         Me.SkipWelcome = True
                         Me.ShowDialog()
                         Me.unlock()
-                        Me.nochangeid = b
+                        Me.nochangeid = oldNochangeid
                     Case -1, 0
                 End Select
             Case "idexp"
@@ -210,13 +210,13 @@ Partial Public Class regwid
                         If Me.lockgui() = False Then
                             Return AuthUIWorkflow(resualt, workflowid)
                         End If
-                        Dim b As Boolean
-                        b = Me.nochangeid
+                        Dim oldNochangeid As Boolean
+                        oldNochangeid = Me.nochangeid
                         Me.nochangeid = True
                         Me.SkipWelcome = True
                         Me.ShowDialog()
                         Me.unlock()
-                        Me.nochangeid = b
+                        Me.nochangeid = oldNochangeid
                     Case -1, 0
 
                 End Select
@@ -251,13 +251,13 @@ Partial Public Class regwid
                         If Me.lockgui() = False Then
                             Return AuthUIWorkflow(resualt, workflowid)
                         End If
-                        Dim b As Boolean
-                        b = Me.nochangeid
+                        Dim oldNochangeid As Boolean
+                        oldNochangeid = Me.nochangeid
                         Me.nochangeid = True
                         Me.SkipWelcome = True
                         Me.ShowDialog()
                         Me.unlock()
-                        Me.nochangeid = b
+                        Me.nochangeid = oldNochangeid
                     Case -1, 0
 
                 End Select
@@ -316,15 +316,15 @@ Partial Public Class regwid
                         If Me.lockgui() = False Then
                             Return AuthUIWorkflow(resualt, workflowid)
                         End If
-                        Dim b As Boolean
-                        b = Me.nochangeid
+                        Dim oldNochangeid As Boolean
+                        oldNochangeid = Me.nochangeid
                         Me.nochangeid = True
                         Me.SkipWelcome = True
                         ' Only this manual path sets _closeWithoutSave before the form is shown.
                         Me._closeWithoutSave = True
                         Me.ShowDialog()
                         Me.unlock()
-                        Me.nochangeid = b
+                        Me.nochangeid = oldNochangeid
                     Case -1, 0
                 End Select
             ' Here btn1 opens the form for activation rather than retrying online.
@@ -359,13 +359,13 @@ Partial Public Class regwid
                         If Me.lockgui() = False Then
                             Return AuthUIWorkflow(resualt, workflowid)
                         End If
-                        Dim b As Boolean
-                        b = Me.nochangeid
+                        Dim oldNochangeid As Boolean
+                        oldNochangeid = Me.nochangeid
                         Me.nochangeid = True
                         Me.SkipWelcome = True
                         Me.ShowDialog()
                         Me.unlock()
-                        Me.nochangeid = b
+                        Me.nochangeid = oldNochangeid
                     Case -1, 0
 
                 End Select
@@ -375,11 +375,11 @@ Partial Public Class regwid
                 If Me.lockgui() = False Then
                     Return FinalResualt
                 End If
-                Dim b As Boolean
-                b = Me.nochangeid
+                Dim oldNochangeid As Boolean
+                oldNochangeid = Me.nochangeid
                 Me.nochangeid = True
                 Me.ShowDialog()
-                Me.nochangeid = b
+                Me.nochangeid = oldNochangeid
         End Select
         Return FinalResualt
     End Function
@@ -398,29 +398,29 @@ Partial Public Class regwid
             rtn.errCode = "l_Cancel"
             Return rtn
         End If
-        Dim xn As New IdInputUI
-        xn.rw = Me
-        xn.dontrad.Visible = False
-        xn.evalp.Visible = False
-        xn.evalrad.Visible = False
-        xn.dontrad.Visible = False
-        xn.enterrad.Checked = True
-        xn.enterrad.Visible = False
-        xn.idbox.Focus()
-        xn.m_vanotact = Me.VAHaveNotAct
-        xn.m_EvalnoAct = False
-        xn.actnow.Visible = False
-        xn.actnow.Checked = True
-        xn.m_EvalnoAct = Me.m_EvalHaveNotAct
-        xn.linkLabel2.Visible = True
+        Dim idForm As New IdInputUI
+        idForm.rw = Me
+        idForm.dontrad.Visible = False
+        idForm.evalp.Visible = False
+        idForm.evalrad.Visible = False
+        idForm.dontrad.Visible = False
+        idForm.enterrad.Checked = True
+        idForm.enterrad.Visible = False
+        idForm.idbox.Focus()
+        idForm.m_vanotact = Me.VAHaveNotAct
+        idForm.m_EvalnoAct = False
+        idForm.actnow.Visible = False
+        idForm.actnow.Checked = True
+        idForm.m_EvalnoAct = Me.m_EvalHaveNotAct
+        idForm.linkLabel2.Visible = True
         rtn.Success = False
-        If xn.ShowDialog = Windows.Forms.DialogResult.OK Then
-            If xn.actnow.Checked = False Then
+        If idForm.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If idForm.actnow.Checked = False Then
                 rtn.errCode = "l_NoAct"
                 rtn.errMsg = "NoAct"
-            ElseIf xn.acterr Then
-                rtn.errMsg = xn.errm
-                rtn.errCode = xn.errcode
+            ElseIf idForm.acterr Then
+                rtn.errMsg = idForm.errm
+                rtn.errCode = idForm.errcode
             Else
 
 
