@@ -30,8 +30,8 @@ Public Class ResourceStrings
 
         ' A new ResourceManager is built on each call, using the current UI culture. An unknown id
         ' returns Nothing.
-        Dim o As New Resources.ResourceManager(GetType(ResourceStrings))
-        GetText = o.GetString(id)
+        Dim manager As New Resources.ResourceManager(GetType(ResourceStrings))
+        GetText = manager.GetString(id)
 
     End Function
     Public Shared ReadOnly Property BkStop() As String
