@@ -7,7 +7,7 @@
  * as the caller set it. It exports no getVersion, so LCS.Version and
  * LCS2.Version report 0.
  *
- * Built by 002_ixnonoLL/src/ixnonoLL.vbproj (target BuildLicDecoderStub) into
+ * Built by ixnonoLL/src/ixnonoLL.vbproj (target BuildLicDecoderStub) into
  * libstrtest5.so and libstrtest5a.so (five arguments, as LCS declares) and, with
  * -DSTRTEST6, libstrtest6.so and libstrtest6a.so (six arguments, as LCS2
  * declares). Mono finds lib<name>.so beside the assemblies.

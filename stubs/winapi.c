@@ -14,7 +14,7 @@
  *   FreeLibrary    reports success.
  * (Mono reads errno as the last error of a SetLastError call.)
  *
- * Built by 001_ixnono/src/ixnono.vbproj (target BuildWinApiStub) into
+ * Built by ixnono/src/ixnono.vbproj (target BuildWinApiStub) into
  * libwinapistub.so beside the assemblies. Only these names are routed here,
  * by dllmap/dllentry in ixnono.dll.config and ixnonomb.dll.config.
  */
